@@ -7,13 +7,6 @@
 Partial Public Class MyForm
     Inherits System.Windows.Forms.Form
 
-    Public Property Kovaryet_F_degeri As Double
-    Public Property KovaryetP_Degeri As Double
-    ''' <summary>
-    ''' Declared with no As clause, so this property is typed Object and accepts any value.
-    ''' </summary>
-    Public Property KovaryetR2Degeri
-
     ''' <summary>
     ''' Pumps pending window messages only when CheckBox1 is ticked, so a long loop that calls this
     ''' each step can repaint and react to clicks; unticked, the call does nothing and the loop runs
