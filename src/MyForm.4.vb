@@ -16,6 +16,10 @@ Partial Public Class MyForm
         Dim Item As String
         Dim sutunSayfasi As String
         Dim activeSheetName As String
+        ' Shown comes once per form; Mono raises it again on the Show at the end of this handler.
+        Static gosterildi As Boolean
+        If gosterildi Then Exit Sub
+        gosterildi = True
 
         InternetKontrolu()
         Bildirim("HOŞ GELDİNİZ")
@@ -26,9 +30,12 @@ Partial Public Class MyForm
         Dim userChoice As DialogResult
         Dim thisExcelAppId As Integer
         ' Win32 call that writes the ID of the process owning Excel's main window into
-        ' thisExcelAppId; if that fails, the ID stays 0 and the other-instance check is skipped in
-        ' favour of the notice below.
-        GetWindowThreadProcessId(New IntPtr(Globals.ThisAddIn.Application.Hwnd), thisExcelAppId)
+        ' thisExcelAppId; if that fails (or user32 is not there), the ID stays 0 and the
+        ' other-instance check is skipped in favour of the notice below.
+        Try
+            GetWindowThreadProcessId(New IntPtr(Globals.ThisAddIn.Application.Hwnd), thisExcelAppId)
+        Catch
+        End Try
 
         If thisExcelAppId > 0 Then
             Dim otherExcelAppsAreOpen As Boolean = False
