@@ -20,6 +20,8 @@ Partial Public Class MyForm
         Static gosterildi As Boolean
         If gosterildi Then Exit Sub
         gosterildi = True
+        ' A new form starts with no covariate chosen (TextBoxCovariate is empty).
+        BirinciKovaryet = False
 
         InternetKontrolu()
         Bildirim("HOŞ GELDİNİZ")

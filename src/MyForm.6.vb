@@ -5,6 +5,7 @@
 ' SelleNiaModule1.DesenMatrisiOlusturma to build the design matrix. Excel's screen updating,
 ' status bar and alerts are changed for the run and restored before the final message.
 Imports Microsoft.Office.Interop.Excel
+Imports Excel = Microsoft.Office.Interop.Excel
 Imports System.Threading
 
 Partial Public Class MyForm
@@ -12,18 +13,24 @@ Partial Public Class MyForm
 
 
     Private Sub ButtonHesabiBaslat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonHesabiBaslat.Click
+        AnovaHesapla(False, False)
+    End Sub
 
+    ''' <summary>
+    ''' The run behind the three analysis buttons; True when the design matrix was built and solved.
+    ''' </summary>
+    Private Function AnovaHesapla(TekYonlu As Boolean, CokYonlu As Boolean) As Boolean
 
         Toplam_ni = 0
         Toplam_ni2 = 0
         NumberOfGroups_k = 0
         EsitOlmayanAltSinifSayilarindaGenel_N = 0
 
-        ' These flags choose the general ANOVA with adjustment coefficients for this run; the
-        ' one-way and multi-way flags are cleared.
-        TekYonluANOVA = False
-        CokYonluANOVA = False
-        GenelANOVAveAritmaKatsayilari = True
+        ' These flags choose the one-way, the multi-way or else the general ANOVA with
+        ' adjustment coefficients for this run.
+        TekYonluANOVA = TekYonlu
+        CokYonluANOVA = CokYonlu
+        GenelANOVAveAritmaKatsayilari = Not (TekYonlu Or CokYonlu)
 
         Dim i As Integer
         Dim Cevap As String
@@ -42,19 +49,19 @@ Partial Public Class MyForm
         ' or Excel setting has been changed.
         If Suan > Convert.ToDateTime(SonKullanma_Tarihi) Then
             MsgBox("Bir Yapısal arıza oluştu. Arıza kodu 001. Bize Başvurun.")
-            Exit Sub
+            Exit Function
 
         Else
 
             ' With an empty trait box, nothing else runs.
             If Me.TextBoxCevap.Text = "" Then
-                Bildirim("Özellik Seçimi Yapın.") : Exit Sub
+                Bildirim("Özellik Seçimi Yapın.") : Exit Function
             End If
 
 
             '' Eğer veri yapısında olmayan bir faktör seçilirse uyar
             If Me.ListBoxKategorikEtkenler.Items.Count = 0 Then
-                MsgBox("Seçtiğiniz Faktorleri Kontrol Ediniz. Yeni Faktor seçiniz.") : Exit Sub
+                MsgBox("Seçtiğiniz Faktorleri Kontrol Ediniz. Yeni Faktor seçiniz.") : Exit Function
             End If
 
 
@@ -197,6 +204,35 @@ Partial Public Class MyForm
         MsgBox("ANOVA SONUÇLANDI. BİR SONRAKİ ADIMA GEÇEBİLİRSİNİZ...")
 
         OlayMesajiEkle("ANOVA SONUÇLANDI. BİR SONRAKİ ADIMA GEÇEBİLİRSİNİZ...")
+        Return KutuklenmisEkleIzin
+    End Function
+
+    ''' <summary>
+    ''' One-way ANOVA, then the pairwise t tests (LSD) of the level means in F with the error
+    ''' degrees of freedom (H5) and mean square (J5); each level's count, from the mean column of
+    ''' DesenMatrisi, goes to column N and the pairs to O to R.
+    ''' </summary>
+    Private Sub BtnTekYon_Click(sender As Object, e As EventArgs) Handles BtnTekYon.Click
+        If Not AnovaHesapla(True, False) Then Exit Sub
+        Dim sheet As Excel.Worksheet = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru")
+        Dim sonSatir As Long = 3
+        Do While sheet.Cells(sonSatir + 1, 1).Value = sheet.Cells(4, 1).Value
+            sonSatir += 1
+            sheet.Cells(sonSatir, 14).Value = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(sonSatir, 3).Value
+        Loop
+        sheet.Range("N2").Value = "n"
+        LSD(sheet.Range("H5").Value, sheet.Range("J5").Value, 4, sonSatir, "F", "B", "N", 4, "O", "P", "Q", "R", "D", "F")
+    End Sub
+
+    ''' <summary>
+    ''' Multi-way ANOVA; with a covariate, its F and P from the table's covariate row and its share
+    ''' of the total sum of squares as R².
+    ''' </summary>
+    Private Sub ButtonANOVA_Click(sender As Object, e As EventArgs) Handles ButtonANOVA.Click
+        If Not AnovaHesapla(False, True) OrElse Not BirinciKovaryet Then Exit Sub
+        Kovaryet_F_degeri = CDbl(BirinciKovaryetF_degeri)
+        KovaryetP_Degeri = BirinciKovaryet_P_Degeri
+        KovaryetR2Degeri = KovaryetKarelerToplami / Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("I3").Value
     End Sub
 
 

@@ -159,6 +159,7 @@ diltaraf:
             DesenMatrisiOlusturma = True
         End If
 hata:
+        ExcelKontrolBitir()
     End Function
 
     ''' <summary>

@@ -80,9 +80,22 @@ Partial Module SelleNiaModule1
     Public Property BirinciKovaryet_P_Degeri As Double
 
     Public Sub ExcelKontrolBaslat()
+        With Globals.ThisAddIn.Application
+            OriginalScreenUpdating = .ScreenUpdating
+            OriginalInteractive = .Interactive
+            OriginalEnableEvents = .EnableEvents
+            .ScreenUpdating = False
+            .Interactive = False
+            .EnableEvents = False
+        End With
     End Sub
 
     Public Sub ExcelKontrolBitir()
+        With Globals.ThisAddIn.Application
+            .ScreenUpdating = OriginalScreenUpdating
+            .Interactive = OriginalInteractive
+            .EnableEvents = OriginalEnableEvents
+        End With
     End Sub
 #End Region
 

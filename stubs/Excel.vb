@@ -352,14 +352,18 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
-        ''' <summary>An address ("A1", "A1:C9", "C:C", "1:1") or two corners (addresses or ranges).</summary>
-        Public ReadOnly Property Range(Cell1 As Object, Optional Cell2 As Object = Nothing) As Range
+        ''' <summary>An address ("A1", "A1:C9", "C:C", "1:1") or two corners (addresses or ranges).
+        ''' Assigning to it sets its Value, as Excel's default member does.</summary>
+        Public Property Range(Cell1 As Object, Optional Cell2 As Object = Nothing) As Object
             Get
                 Dim a As Range = If(TypeOf Cell1 Is Range, CType(Cell1, Range), Adres(CStr(Cell1)))
                 If Cell2 Is Nothing Then Return a
                 Dim b As Range = If(TypeOf Cell2 Is Range, CType(Cell2, Range), Adres(CStr(Cell2)))
                 Return Alan(Math.Min(a.R1, b.R1), Math.Min(a.C1, b.C1), Math.Max(a.R2, b.R2), Math.Max(a.C2, b.C2))
             End Get
+            Set(deger As Object)
+                CType(Range(Cell1, Cell2), Range).Value = deger
+            End Set
         End Property
 
         Friend Function Adres(metin As String) As Range
