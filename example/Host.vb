@@ -44,8 +44,8 @@ Public Module Host
         For Each sekme In eklenti.Ribbon.Tabs
             serit.Controls.Add(New Label() With {.Text = sekme.Label, .AutoSize = True, .Font = New Drawing.Font(pencere.Font, Drawing.FontStyle.Bold)})
             For Each grup In sekme.Groups
-                Dim kutu As New GroupBox() With {.Text = grup.Label, .AutoSize = True}
-                Dim dugmeler As New FlowLayoutPanel() With {.Dock = DockStyle.Fill, .AutoSize = True}
+                Dim kutu As New GroupBox() With {.Text = grup.Label, .AutoSize = True, .AutoSizeMode = AutoSizeMode.GrowAndShrink}
+                Dim dugmeler As New FlowLayoutPanel() With {.Location = New Drawing.Point(3, 16), .AutoSize = True}
                 For Each oge In grup.Items.OfType(Of Microsoft.Office.Tools.Ribbon.RibbonButton)()
                     Dim dugme As New Button() With {.Text = oge.Label, .AutoSize = True}
                     AddHandler dugme.Click, Sub() oge.PerformClick()
