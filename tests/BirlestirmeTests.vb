@@ -6,8 +6,7 @@ Public Class BirlestirmeTests
         Dim kaynak = CType(app.ActiveWorkbook.Sheets.Add(), Excel.Worksheet)
         kaynak.Name = "Kaynak"
         SayfayaYaz(kaynak, {New Object() {"Kupe", "Agirlik"}, New Object() {"TR1", 300}, New Object() {"TR2", 310}, New Object() {"TR9", 280}})
-        ZalnoRio.Globals.ThisAddIn.Ribbon.BtnAnahtarlaBirleştir.PerformClick()
-        Dim f = AcikForm(Of ZalnoRio.FrmAnahtarlaBirlestirme)()
+        Dim f = RibbondanAc(Of ZalnoRio.FrmAnahtarlaBirlestirme)(ZalnoRio.Globals.ThisAddIn.Ribbon.BtnAnahtarlaBirleştir)
         f.cmbKaynakSayfa.SelectedItem = "Kaynak"
         f.cmbHedefSayfa.SelectedItem = "Hedef"
         Return f

@@ -7,15 +7,10 @@ Public Class HasarliVeriTests
         New Object() {"No", "Agirlik"}, New Object() {1, 10}, New Object() {2, "on iki"},
         New Object() {3, 12}, New Object() {4, Nothing}, New Object() {5, 14}}
 
-    Private Shared Function Ac() As ZalnoRio.FrmHasarliVeri
-        ZalnoRio.Globals.ThisAddIn.Ribbon.Button1.PerformClick()
-        Return AcikForm(Of ZalnoRio.FrmHasarliVeri)()
-    End Function
-
     <Fact>
     Public Sub ScanStopsAtEachDamagedValueInOrder()
         Dim app = Kitap("Veri", Kayitlar)
-        Dim f = Ac()
+        Dim f = RibbondanAc(Of ZalnoRio.FrmHasarliVeri)(ZalnoRio.Globals.ThisAddIn.Ribbon.Button1)
         Assert.Equal({"No", "Agirlik"}, f.LstBoxKanakCalismaSayfasi.Items.Cast(Of String)())
         f.LstBoxKanakCalismaSayfasi.SelectedItem = "Agirlik"
         f.ButtonCalismaSayfasiniGetir.PerformClick()
@@ -35,8 +30,8 @@ Public Class HasarliVeriTests
 
     <Fact>
     Public Sub ScanWithoutDataTypeDoesNothing()
-        Dim app = Kitap("Veri", Kayitlar)
-        Dim f = Ac()
+        Kitap("Veri", Kayitlar)
+        Dim f = RibbondanAc(Of ZalnoRio.FrmHasarliVeri)(ZalnoRio.Globals.ThisAddIn.Ribbon.Button1)
         f.LstBoxKanakCalismaSayfasi.SelectedItem = "Agirlik"
         f.ButtonIncelemeBaslat.PerformClick()
         Assert.Equal("YOK", f.ComboBoxVeriTipi.Text)

@@ -9,8 +9,7 @@ Public Class IstatistikTests
     <Fact>
     Public Sub DescriptiveStatisticsAndSubgroupCounts()
         Kitap("Veri", Kayitlar)
-        ZalnoRio.Globals.ThisAddIn.Ribbon.Button2.PerformClick()
-        Dim f = AcikForm(Of ZalnoRio.FrmTanimlayiciIstatistik)()
+        Dim f = RibbondanAc(Of ZalnoRio.FrmTanimlayiciIstatistik)(ZalnoRio.Globals.ThisAddIn.Ribbon.Button2)
         f.LstBoxKaynakCalismaSayfasi.SelectedItem = "Agirlik"
         f.ButtonCalismaSayfasiniGetir.PerformClick()
         f.ButtonTanimlayici.PerformClick()
@@ -28,8 +27,7 @@ Public Class IstatistikTests
     <Fact>
     Public Sub DescriptiveStatisticsOfTextColumnReportsError()
         Kitap("Veri", Kayitlar)
-        ZalnoRio.Globals.ThisAddIn.Ribbon.Button2.PerformClick()
-        Dim f = AcikForm(Of ZalnoRio.FrmTanimlayiciIstatistik)()
+        Dim f = RibbondanAc(Of ZalnoRio.FrmTanimlayiciIstatistik)(ZalnoRio.Globals.ThisAddIn.Ribbon.Button2)
         f.LstBoxKaynakCalismaSayfasi.SelectedItem = "Cins"
         Using m As New Mesajlar()
             f.ButtonTanimlayici.PerformClick()
@@ -44,8 +42,7 @@ Public Class IstatistikTests
         ' Mean 13.9, sample SD 9.2189: only 40 (row 11) lies beyond 2 SD, at Z = 2.831.
         Dim veri = {10, 12, 10, 12, 10, 12, 10, 12, 11, 40}.Select(Function(x, i) New Object() {i + 1, x}).Prepend(New Object() {"No", "Agirlik"}).ToArray()
         Dim app = Kitap("Veri", veri)
-        ZalnoRio.Globals.ThisAddIn.Ribbon.BtnAykiriDegerler.PerformClick()
-        Dim f = AcikForm(Of ZalnoRio.FrmAykiriDeger)()
+        Dim f = RibbondanAc(Of ZalnoRio.FrmAykiriDeger)(ZalnoRio.Globals.ThisAddIn.Ribbon.BtnAykiriDegerler)
         Assert.Equal(3D, f.NumericUpDownZEsik.Value)
         f.LstBoxKaynakCalismaSayfasi.SelectedItem = "Agirlik"
         f.NumericUpDownZEsik.Value = 2
@@ -69,8 +66,7 @@ Public Class IstatistikTests
     <Fact>
     Public Sub OutlierAnalysisNeedsAColumnWithData()
         Kitap("Veri", New Object() {"No", "Agirlik", "Not"}, New Object() {1, 10})
-        ZalnoRio.Globals.ThisAddIn.Ribbon.BtnAykiriDegerler.PerformClick()
-        Dim f = AcikForm(Of ZalnoRio.FrmAykiriDeger)()
+        Dim f = RibbondanAc(Of ZalnoRio.FrmAykiriDeger)(ZalnoRio.Globals.ThisAddIn.Ribbon.BtnAykiriDegerler)
         Using m As New Mesajlar()
             f.LstBoxKaynakCalismaSayfasi.SelectedIndex = -1
             f.ButtonAnaliz.PerformClick()

@@ -11,8 +11,7 @@ Public Class MyFormTests
 
     ''' <summary>Opens MyForm from the ribbon on the sheet "Veri" and chooses the trait and factors as a user would.</summary>
     Private Shared Function Hazirla(ozellik As String, ParamArray faktorler As String()) As ZalnoRio.MyForm
-        ZalnoRio.Globals.ThisAddIn.Ribbon.BtnHesaplar1.PerformClick()
-        Dim f = AcikForm(Of ZalnoRio.MyForm)()
+        Dim f = RibbondanAc(Of ZalnoRio.MyForm)(ZalnoRio.Globals.ThisAddIn.Ribbon.BtnHesaplar1)
         f.ListBoxKaynakCalismaSayfalari.SelectedItem = "Veri"
         f.ButtonCalismaSayfasiniGetir.PerformClick()
         f.ButtonVeriSayfasiOnayi.PerformClick()

@@ -35,6 +35,12 @@ Friend Module Yardimci
         Return Application.OpenForms.OfType(Of T)().LastOrDefault()
     End Function
 
+    ''' <summary>Clicks the ribbon button and returns the form it opened.</summary>
+    Friend Function RibbondanAc(Of T As Form)(dugme As Microsoft.Office.Tools.Ribbon.RibbonButton) As T
+        dugme.PerformClick()
+        Return AcikForm(Of T)()
+    End Function
+
     Friend Sub FormlariKapat()
         For Each f In Application.OpenForms.Cast(Of Form)().ToList()
             f.Dispose()
