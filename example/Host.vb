@@ -59,6 +59,7 @@ Public Module Host
         pencere.Controls.Add(SayfaSecimi)
         pencere.Controls.Add(serit)
         AddHandler SayfaSecimi.SelectedIndexChanged, Sub() Yenile()
+        AddHandler SayfaSecimi.SelectionChangeCommitted, Sub() CType(App.ActiveWorkbook.Sheets(SayfaSecimi.SelectedItem), Excel.Worksheet).Activate()
         AddHandler pencere.FormClosing, Sub() If cikti IsNot Nothing Then Yaz(cikti)
         Zamanlayici.Start()
         Yenile()
@@ -81,7 +82,9 @@ Public Module Host
             Return
         End If
         Dim hucreler = Oku(CType(kitap.Sheets(SayfaSecimi.SelectedItem), Excel.Worksheet))
-        Tablo.ColumnCount = Math.Max(1, hucreler.GetLength(1))
+        Dim sutunlar = Math.Max(1, hucreler.GetLength(1))
+        If sutunlar < Tablo.ColumnCount AndAlso Tablo.RowCount > 0 Then Tablo.CurrentCell = Tablo(0, 0)
+        Tablo.ColumnCount = sutunlar
         Tablo.RowCount = hucreler.GetLength(0)
         For r = 0 To hucreler.GetLength(0) - 1
             For c = 0 To hucreler.GetLength(1) - 1

@@ -115,7 +115,6 @@ Namespace Microsoft.Office.Interop.Excel
     End Class
 
     Public Class Workbooks
-        Implements IEnumerable
         Private ReadOnly _app As Application
         Friend ReadOnly Liste As New List(Of Workbook)
 
@@ -131,7 +130,6 @@ Namespace Microsoft.Office.Interop.Excel
 
         Default Public ReadOnly Property Item(index As Object) As Workbook
             Get
-                If TypeOf index Is String Then Return Liste.First(Function(w) String.Equals(w.Name, CStr(index), StringComparison.OrdinalIgnoreCase))
                 Return Liste(CInt(index) - 1)
             End Get
         End Property
@@ -142,10 +140,6 @@ Namespace Microsoft.Office.Interop.Excel
             Liste.Add(kitap)
             kitap.Activate()
             Return kitap
-        End Function
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return Liste.GetEnumerator()
         End Function
     End Class
 
