@@ -215,10 +215,11 @@ Partial Public Class MyForm
     Private Sub BtnTekYon_Click(sender As Object, e As EventArgs) Handles BtnTekYon.Click
         If Not AnovaHesapla(True, False) Then Exit Sub
         Dim sheet As Excel.Worksheet = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru")
+        Dim desen As Excel.Worksheet = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi")
         Dim sonSatir As Long = 3
         Do While sheet.Cells(sonSatir + 1, 1).Value = sheet.Cells(4, 1).Value
             sonSatir += 1
-            sheet.Cells(sonSatir, 14).Value = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(sonSatir, 3).Value
+            sheet.Cells(sonSatir, 14).Value = desen.Cells(sonSatir, 3).Value
         Loop
         sheet.Range("N2").Value = "n"
         LSD(sheet.Range("H5").Value, sheet.Range("J5").Value, 4, sonSatir, "F", "B", "N", 4, "O", "P", "Q", "R", "D", "F")
