@@ -90,9 +90,12 @@ Public Class MyFormTests
         ' model mu + Grup + Cins, by least squares.
         Dim y = Vector(Of Double).Build.DenseOfEnumerable(veri.Skip(1).Select(Function(r) CDbl(r(4))))
         Dim tam = Matrix(Of Double).Build.DenseOfRows(veri.Skip(1).Select(Function(r) New Double() {1, If(r(1) = "B", 1, 0), If(r(2) = "D", 1, 0), CDbl(r(3))}))
-        Dim hataTam = (y - tam * tam.QR().Solve(y)).DotProduct(y - tam * tam.QR().Solve(y))
-        Dim azalt = tam.SubMatrix(0, 10, 0, 3)
-        Dim hataAzalt = (y - azalt * azalt.QR().Solve(y)).DotProduct(y - azalt * azalt.QR().Solve(y))
+        Dim hataKT = Function(x As Matrix(Of Double))
+                         Dim artik = y - x * x.QR().Solve(y)
+                         Return artik.DotProduct(artik)
+                     End Function
+        Dim hataTam = hataKT(tam)
+        Dim hataAzalt = hataKT(tam.SubMatrix(0, 10, 0, 3))
         Dim kovaryetKT = hataAzalt - hataTam
         Dim toplamKT = y.DotProduct(y) - y.Sum() ^ 2 / 10
         Assert.Equal(kovaryetKT / (hataTam / 6), f.Kovaryet_F_degeri, 4)
