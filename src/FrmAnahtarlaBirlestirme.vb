@@ -252,15 +252,17 @@ Public Class FrmAnahtarlaBirlestirme
         Dim kaynakTablo As New DataTable("Kaynak")
         kaynakTablo.Columns.Add("KaynakSatir", GetType(Integer))
         kaynakTablo.Columns.Add("Anahtar", GetType(String))
-        kaynakTablo.Columns.Add(kaynakAlan, GetType(String))
+        ' A field named like a fixed column, such as "Anahtar", gets the suffix " (Kaynak)".
+        Dim kaynakAlanKolonu As DataColumn = kaynakTablo.Columns.Add(If(kaynakTablo.Columns.Contains(kaynakAlan), kaynakAlan & " (Kaynak)", kaynakAlan), GetType(String))
 
         Dim sonucTablo As New DataTable("Sonuc")
         sonucTablo.Columns.Add("HedefSatir", GetType(Integer))
         sonucTablo.Columns.Add("Anahtar", GetType(String))
         sonucTablo.Columns.Add("Durum", GetType(String))
         ' The result grid shows the text that would be written under the chosen or typed column
-        ' name, even when that column does not yet exist in the sheet.
-        sonucTablo.Columns.Add(hedefYazmaSutunu, GetType(String))
+        ' name, even when that column does not yet exist in the sheet; a name taken by a fixed
+        ' column, such as "Durum", gets the suffix " (Hedef)".
+        Dim yazmaKolonu As DataColumn = sonucTablo.Columns.Add(If(sonucTablo.Columns.Contains(hedefYazmaSutunu), hedefYazmaSutunu & " (Hedef)", hedefYazmaSutunu), GetType(String))
 
         Dim kaynakAnahtarIndex As Integer = kaynakKolonHaritasi(kaynakAnahtarKolon)
         Dim hedefAnahtarIndex As Integer = hedefKolonHaritasi(hedefAnahtarKolon)
@@ -287,7 +289,7 @@ Public Class FrmAnahtarlaBirlestirme
             If kaynakKolonHaritasi.ContainsKey(kaynakAlan) Then
                 Dim alanDegeri As String = HucreyiMetneCevir(kaynakSayfa.Cells(kaynakSatir, kaynakKolonHaritasi(kaynakAlan)).Value)
                 alanDegerleri(kaynakAlan) = alanDegeri
-                satir(kaynakAlan) = alanDegeri
+                satir(kaynakAlanKolonu) = alanDegeri
             End If
 
             kaynakTablo.Rows.Add(satir)
@@ -316,7 +318,7 @@ Public Class FrmAnahtarlaBirlestirme
             If kaynakVeri.ContainsKey(anahtar) Then
                 sonucSatiri("Durum") = "Eşleşti"
                 If kaynakVeri(anahtar).ContainsKey(kaynakAlan) Then
-                    sonucSatiri(hedefYazmaSutunu) = kaynakVeri(anahtar)(kaynakAlan)
+                    sonucSatiri(yazmaKolonu) = kaynakVeri(anahtar)(kaynakAlan)
                 End If
                 eslesen += 1
             Else
@@ -520,10 +522,12 @@ Public Class FrmAnahtarlaBirlestirme
 
                     ' Yerel ayara göre metni sayıya çevirmeyi dene
                     Dim sayi As Double
-                    ' The value is first parsed with the current culture. Only if that fails is it
-                    ' parsed again with commas turned into dots under the invariant culture. Text
-                    ' that fails both, such as "12 kg", is written unchanged as text.
-                    If Double.TryParse(deger, Globalization.NumberStyles.Any, Globalization.CultureInfo.CurrentCulture, sayi) Then
+                    ' The value is first parsed with the current culture, without thousands
+                    ' separators, so a "." that groups thousands there does not turn "5.3" into 53.
+                    ' Only if that fails is it parsed again with commas turned into dots under the
+                    ' invariant culture. Text that fails both, such as "12 kg", is written
+                    ' unchanged as text.
+                    If Double.TryParse(deger, Globalization.NumberStyles.Any And Not Globalization.NumberStyles.AllowThousands, Globalization.CultureInfo.CurrentCulture, sayi) Then
                         ' Assigning a Double through Value2 stores a real number, so Excel can sum
                         ' and sort the column.
                         hedefHucre.Value2 = sayi

@@ -139,6 +139,8 @@ Public Class FrmAykiriDeger
 
             ' Her hücreyi kontrol et ve aykırı değerleri tespit et
             Dim Satir As Long = 0
+            ' Counts the numeric cells, the only ones that are tested.
+            Dim VeriSayisi As Long = 0
             ' Each cell is handled on its own. Numeric cells beyond the threshold are painted and
             ' listed, other numeric cells have any fill removed (which also clears colours from
             ' earlier runs), and blank or text cells are left untouched.
@@ -155,6 +157,7 @@ Public Class FrmAykiriDeger
                         ' equal, the deviation is 0, each Z is 0/0 (NaN), no comparison succeeds
                         ' and nothing is flagged.
                         Dim YeniVeri As Double = HucreDegeri.Value
+                        VeriSayisi = VeriSayisi + 1
 
                         ' Z-Score hesapla
                         Dim ZScore As Double = (YeniVeri - Ortalama) / StandartSapma
@@ -196,12 +199,11 @@ Public Class FrmAykiriDeger
 
             ' Özet bilgiler
             ListBoxSonuclar.Items.Add("-------------------------------------------")
-            ' The total counts every row from 2 to b, blanks and text included, so the ratio is
-            ' per row rather than per numeric value: b = 101 with 5 outliers gives 100 rows and
-            ' 5%.
-            ListBoxSonuclar.Items.Add("Toplam Veri Sayısı: " & CStr(b - 1))
+            ' The total counts the numeric values only, so blanks and text do not lower the ratio:
+            ' 100 numbers with 5 outliers give 5%.
+            ListBoxSonuclar.Items.Add("Toplam Veri Sayısı: " & CStr(VeriSayisi))
             ListBoxSonuclar.Items.Add("Aykırı Değer Sayısı: " & CStr(Adet))
-            ListBoxSonuclar.Items.Add("Aykırı Değer Oranı: %" & Format((Adet / (b - 1)) * 100, "##.##"))
+            ListBoxSonuclar.Items.Add("Aykırı Değer Oranı: %" & Format((Adet / VeriSayisi) * 100, "##.##"))
 
             If Adet = 0 Then
                 MessageBox.Show("Aykırı değer tespit edilmedi!", "Bilgi", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -220,8 +222,8 @@ Public Class FrmAykiriDeger
 
         ' ListBox'taki tüm bilgileri birleştir
         For i = 0 To ListBoxSonuclar.Items.Count - 1
-            ' Each item ends with a space and a bare carriage return (vbCr), not CR+LF.
-            MetinSatiri.Append(ListBoxSonuclar.Items.Item(i) & " " & vbCr)
+            ' Each item ends with a space and a carriage return and line feed (vbCrLf).
+            MetinSatiri.Append(ListBoxSonuclar.Items.Item(i) & " " & vbCrLf)
         Next
 
         ' Panoya kopyala

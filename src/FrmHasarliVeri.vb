@@ -110,6 +110,11 @@ Public Class FrmHasarliVeri
             MesajKutusu.Bildirim("Veri tipini seçerek yeniden deneyin...")
             Exit Sub
         End If
+        ' The scan starts after the row in the row box, so that box must hold a whole number.
+        If Not Long.TryParse(TextBoxSatirNo.Text, Nothing) Then
+            MesajKutusu.Bildirim("Satır numarasını girerek yeniden deneyin...")
+            Exit Sub
+        End If
 
         'Tarama burada baslıyor.
 
@@ -172,7 +177,7 @@ Public Class FrmHasarliVeri
                     satiranlikveri = "Satir: " & Sutun & " Sutun: " & SutunKodu & " Sayısal olmayan veri."
                     LstBoxMesajlar.Items.Add(satiranlikveri)
                     TextBoxSatirNo.Text = Sutun
-                    LstBoxMesajlar.SelectedItem = LstBoxMesajlar.SelectedIndex
+                    LstBoxMesajlar.SelectedIndex = LstBoxMesajlar.Items.Count - 1
                     sh.Cells(Sutun, SutunKodu).Select()
                     sh.Cells(Sutun, 1).EntireRow.Interior.Color = ColorTranslator.ToOle(Color.Aqua)
                     ' Screen updating is turned back on so the user can see the selected cell and
@@ -211,7 +216,7 @@ Public Class FrmHasarliVeri
                     satiranlikveri = "Satir: " & Sutun & " Sutun: " & SutunKodu & " Boşluk var."
                     LstBoxMesajlar.Items.Add(satiranlikveri)
                     TextBoxSatirNo.Text = Sutun
-                    LstBoxMesajlar.SelectedItem = LstBoxMesajlar.SelectedIndex
+                    LstBoxMesajlar.SelectedIndex = LstBoxMesajlar.Items.Count - 1
                     sh.Cells(Sutun, SutunKodu).Select()
                     Globals.ThisAddIn.Application.ScreenUpdating = True 'Arkaplan degisiklikleri görüntüleme
                     System.Windows.Forms.Application.DoEvents() 'ekran surekli olsun diye.
@@ -240,7 +245,7 @@ Public Class FrmHasarliVeri
                     satiranlikveri = "Satir: " & Sutun & " Sutun: " & SutunKodu & " Sayısal veri."
                     LstBoxMesajlar.Items.Add(satiranlikveri)
                     TextBoxSatirNo.Text = Sutun
-                    LstBoxMesajlar.SelectedItem = LstBoxMesajlar.SelectedIndex
+                    LstBoxMesajlar.SelectedIndex = LstBoxMesajlar.Items.Count - 1
                     sh.Cells(Sutun, SutunKodu).Select()
                     Globals.ThisAddIn.Application.ScreenUpdating = True 'Arkaplan degisiklikleri görüntüleme
                     System.Windows.Forms.Application.DoEvents() 'ekran surekli olsun diye.
@@ -275,7 +280,7 @@ Public Class FrmHasarliVeri
                     satiranlikveri = "Satir: " & Sutun & " Sutun: " & SutunKodu & " Boşluk ."
                     LstBoxMesajlar.Items.Add(satiranlikveri)
                     TextBoxSatirNo.Text = Sutun
-                    LstBoxMesajlar.SelectedItem = LstBoxMesajlar.SelectedIndex
+                    LstBoxMesajlar.SelectedIndex = LstBoxMesajlar.Items.Count - 1
                     sh.Cells(Sutun, SutunKodu).Select()
                     Globals.ThisAddIn.Application.ScreenUpdating = True 'Arkaplan degisiklikleri görüntüleme
                     System.Windows.Forms.Application.DoEvents() 'ekran surekli olsun diye.
@@ -296,7 +301,7 @@ Public Class FrmHasarliVeri
                         satiranlikveri = "Satir: " & Sutun & " Sutun: " & SutunKodu & " Tarih değil."
                         LstBoxMesajlar.Items.Add(satiranlikveri)
                         TextBoxSatirNo.Text = Sutun
-                        LstBoxMesajlar.SelectedItem = LstBoxMesajlar.SelectedIndex
+                        LstBoxMesajlar.SelectedIndex = LstBoxMesajlar.Items.Count - 1
                         sh.Cells(Sutun, SutunKodu).Select()
                         Globals.ThisAddIn.Application.ScreenUpdating = True 'Arkaplan degisiklikleri görüntüleme
                         System.Windows.Forms.Application.DoEvents() 'ekran surekli olsun diye.
@@ -311,6 +316,8 @@ Public Class FrmHasarliVeri
             End If
         Next
         ProgressBar1.Visible = False
+        ' A scan that found nothing turns screen updating back on here, as a hit does above.
+        Globals.ThisAddIn.Application.ScreenUpdating = True
         ' This also holds when the loop never runs because the start row is past EnSonSatir, and
         ' when a mismatch is found on the last row itself.
         If Sutun >= EnSonSatir Then

@@ -50,7 +50,11 @@ Public Class FrmTanimlayiciIstatistik
         SonSatir = Aktifsayfa.Cells(AktifSatirlar.Count, 1).End(Excel.XlDirection.xlUp).Row
         SatirSayisi = SonSatir - 1  'Başlıkdan dolayı
 
-        ' Needs a selected heading; the Shown handler selects the first one.
+        ' Needs a selected heading; the Shown handler selects the first one, unless row 1 is empty.
+        If LstBoxKaynakCalismaSayfasi.SelectedIndex < 0 Then
+            MessageBox.Show("Lütfen bir sütun seçin!")
+            Exit Sub
+        End If
         TextBoxVeriSutunu.Text = LstBoxKaynakCalismaSayfasi.Items(LstBoxKaynakCalismaSayfasi.SelectedIndex)
         SutunKodu = LstBoxKaynakCalismaSayfasi.SelectedIndex + 1
         lblSutunKodu.Text = "Sutun Kodu: " & SutunKodu.ToString
@@ -103,7 +107,7 @@ Public Class FrmTanimlayiciIstatistik
     End Sub
 
     Private Sub ButtonCalismaSayfasiniGetir_Click(sender As Object, e As EventArgs) Handles ButtonCalismaSayfasiniGetir.Click
-
+        If LstBoxKaynakCalismaSayfasi.SelectedIndex < 0 Then Exit Sub
         TextBoxVeriSutunu.Text = LstBoxKaynakCalismaSayfasi.Items(LstBoxKaynakCalismaSayfasi.SelectedIndex)
         SutunKodu = LstBoxKaynakCalismaSayfasi.SelectedIndex + 1
         lblSutunKodu.Text = "Sutun Kodu: " & SutunKodu.ToString
@@ -151,8 +155,8 @@ Public Class FrmTanimlayiciIstatistik
 
         MetinSatiri.Clear()
         For ListeSatirIndex = 0 To ListBoxIstatistikler.Items.Count - 1
-            ' Lines are separated by a single carriage return, with a trailing space on each.
-            MetinSatiri.Append(ListBoxIstatistikler.Items(ListeSatirIndex) & " " & vbCr)
+            ' Lines are separated by a carriage return and line feed, with a trailing space on each.
+            MetinSatiri.Append(ListBoxIstatistikler.Items(ListeSatirIndex) & " " & vbCrLf)
 
         Next
         Clipboard.SetDataObject(MetinSatiri.ToString)

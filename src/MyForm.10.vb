@@ -46,6 +46,8 @@ Partial Public Class MyForm
             End If
             Await Task.Delay(100)
         Next
+        ' The tray icon goes once its balloon has had its three seconds.
+        notifyIcon.Dispose()
         ' The last pass (i = 30) is even, so this restores the black-and-white look.
         LblNotification.BackColor = System.Drawing.Color.Black
         LblNotification.ForeColor = System.Drawing.Color.White

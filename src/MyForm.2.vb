@@ -75,7 +75,9 @@ Partial Public Class MyForm
         ' State is a flag set that can also carry Focus and other bits, so the Selected bit is
         ' masked out rather than compared whole.
         If (e.State And DrawItemState.Selected) = DrawItemState.Selected Then
-            e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(51, 153, 255)), e.Bounds)
+            Using secimFircasi As New SolidBrush(Color.FromArgb(51, 153, 255))
+                e.Graphics.FillRectangle(secimFircasi, e.Bounds)
+            End Using
             e.Graphics.DrawString(itemText, e.Font, Brushes.White, e.Bounds, StringFormat.GenericDefault)
         Else
             ' Unselected items keep the background painted by DrawBackground and use light grey

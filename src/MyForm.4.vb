@@ -208,10 +208,11 @@ Partial Public Class MyForm
             End Try
         End If
 
-        ' Turning off alerts stops Excel from asking for confirmation before the delete; alerts
-        ' are not turned back on in this handler.
+        ' Turning off alerts stops Excel from asking for confirmation before the delete; they are
+        ' turned back on right after it.
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Delete()
+        Globals.ThisAddIn.Application.DisplayAlerts = True
         ' "VeriSayfasi" is deleted and added again, so it starts empty.
         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Add.Name = "VeriSayfasi"
         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Activate

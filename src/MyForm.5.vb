@@ -63,8 +63,8 @@ Partial Public Class MyForm
             ' Counts contiguous headers from A1. If A1:E1 are filled and F1 is empty, this gives
             ' 5. A gap in the header row stops the count at the gap.
             SutunIndeksi = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Range("A1").End(Excel.XlDirection.xlToRight).Column
-            ' Last filled row is found by looking upward from row 65000 in column B.
-            SatirIndeksi = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Range("B65000").End(Excel.XlDirection.xlUp).Row
+            ' Last filled row is found by looking upward from the sheet's last row in column B.
+            SatirIndeksi = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Cells(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Rows.Count, 2).End(Excel.XlDirection.xlUp).Row
 
             ' 26 is the width of the A1:Z1 range read below, so a wider header row would index
             ' past it.
@@ -75,6 +75,7 @@ Partial Public Class MyForm
             ElseIf SatirIndeksi > 65000 Then
                 Bildirim("Enfazla 65000 satırlık bir veri seti ile çalışabilirsiniz...")
                 OlayMesajiEkle("Enfazla 65000 satırlık bir veri seti ile çalışabilirsiniz...")
+                Exit Sub
             End If
 
             ListBoxVeriSayfasiSutunlari.Items.Clear()

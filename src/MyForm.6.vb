@@ -200,10 +200,10 @@ Partial Public Class MyForm
             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(1, 7).Value = "^b >>"
         End If
 
-        ' This completion message appears after the failure branch as well as after success.
-        MsgBox("ANOVA SONUÇLANDI. BİR SONRAKİ ADIMA GEÇEBİLİRSİNİZ...")
+        ' The completion message appears only after success; the failure branch has warned above.
+        If KutuklenmisEkleIzin Then MsgBox("ANOVA SONUÇLANDI. BİR SONRAKİ ADIMA GEÇEBİLİRSİNİZ...")
 
-        OlayMesajiEkle("ANOVA SONUÇLANDI. BİR SONRAKİ ADIMA GEÇEBİLİRSİNİZ...")
+        If KutuklenmisEkleIzin Then OlayMesajiEkle("ANOVA SONUÇLANDI. BİR SONRAKİ ADIMA GEÇEBİLİRSİNİZ...")
         Return KutuklenmisEkleIzin
     End Function
 

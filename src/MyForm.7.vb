@@ -132,7 +132,8 @@ Partial Public Class MyForm
             Try
                 ' Alerts are switched off so Excel's confirmation prompt does not stop each
                 ' Delete. Any of the six named sheets that is absent makes Delete throw, and the
-                ' Catch branch runs. Sheets deleted before that point stay deleted.
+                ' Catch branch runs and turns alerts back on. Sheets deleted before that point stay
+                ' deleted.
                 Globals.ThisAddIn.Application.DisplayAlerts = False
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VA").Delete
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Delete
@@ -147,6 +148,7 @@ Partial Public Class MyForm
                 SmartDoEvents()
             Catch ex As Exception
                 System.Media.SystemSounds.Asterisk.Play()
+                Globals.ThisAddIn.Application.DisplayAlerts = True
                 Me.Show()
                 Bildirim("Sadece Sayfa1 kalacak şekilde, eski sayfaları temizleyin ve asistanı yeniden başlatın.")
                 OlayMesajiEkle("Sadece Sayfa1 kalacak şekilde, eski sayfaları temizleyin ve asistanı yeniden başlatın.")

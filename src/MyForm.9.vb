@@ -197,8 +197,9 @@ Partial Public Class MyForm
 
     Private Sub BtnCovariate_Click(sender As Object, e As EventArgs) Handles BtnCovariate.Click
         ' Two empty boxes also count as equal. A covariate can therefore be taken only after a
-        ' response is set, or while a covariate is already shown.
-        If TextBoxCevap.Text = TextBoxCovariate.Text Then
+        ' response is set, or while a covariate is already shown. The selected column must not be
+        ' the response either.
+        If TextBoxCevap.Text = TextBoxCovariate.Text OrElse TextBoxCevap.Text.Equals(ListBoxVeriSayfasiSutunlari.SelectedItem) Then
             Bildirim("Kovaryet ile Cevap özellik aynı olmamalıdır...")
             OlayMesajiEkle("Kovaryet ile Cevap özellik aynı olmamalıdır...")
             Exit Sub
@@ -220,7 +221,10 @@ Partial Public Class MyForm
         If ListBoxVeriSayfasiSutunlari.SelectedIndex < 0 Or TextBoxCevap.Text = "" Then
             ''Cevap faktör filan kısmına tıklanırsa bir şey yapılmayacak...
             ''Eğer Cevap'a ait bir veri girişi yapılmamışsa kullanıcı çift tıklayarak bir Cevap sütununu seçebilir.
-            If TextBoxCevap.Text = "" And ListBoxKategorikEtkenler.Items.Count = 0 Then TextBoxCevap.Text = yedekFaktor
+            If TextBoxCevap.Text = "" And ListBoxKategorikEtkenler.Items.Count = 0 Then
+                TextBoxCevap.Text = yedekFaktor
+                ListBoxVeriSayfasiSutunlari.Items.Remove(yedekFaktor)
+            End If
             Exit Sub ''GEREKSIZ KAPISI
         End If
         ''Cevap Özelligi aynı zamanda Değişken faktör olamaz
@@ -272,7 +276,7 @@ Partial Public Class MyForm
     ''' <summary>
     ''' The panel sits near the top-right of the form. "success" gives green, "warning" gives orange
     ''' and any other value gives red. Await lets the form keep responding during the 3 seconds, and
-    ''' the panel is removed on the UI thread afterwards.
+    ''' the panel is removed and disposed on the UI thread afterwards.
     ''' </summary>
     Public Async Sub ModernBildirim(mesaj As String, tip As String)
         Dim bildirimPaneli As New Panel With {
@@ -294,5 +298,7 @@ Partial Public Class MyForm
         bildirimPaneli.BringToFront()
         Await Task.Delay(3000)
         Me.Controls.Remove(bildirimPaneli)
+        bildirimPaneli.Dispose()
+        bildirimEtiketi.Font.Dispose()
     End Sub
 End Class

@@ -40,10 +40,11 @@ Partial Module SelleNiaModule1
             MessageBox.Show("Sutun Sayısı: " & ToplamSutun & " görünmektedir. Bu 26 dan fazla olmamalıdır. Düşürüp yeniden deneyin.")
             GenelHata = True : GoTo hata
         End If
-        ' Gives the last filled row of column B, found by searching upward from B65000.
-        v = CLng(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Range("B65000").[End](Excel.XlDirection.xlUp).Row)
+        ' Gives the last filled row of column B, found by searching upward from the sheet's last row.
+        v = CLng(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Cells(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Rows.Count, 2).[End](Excel.XlDirection.xlUp).Row)
         If v > 65000 Then
             MessageBox.Show("Enfazla 65000 satırlık bir veri seti ile çalışabilirsiniz...")
+            GenelHata = True : GoTo hata
         End If
         If MyForm.CheckBox1.Checked = False Then
             Globals.ThisAddIn.Application.ScreenUpdating = False

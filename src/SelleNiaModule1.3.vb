@@ -58,8 +58,8 @@ Partial Module SelleNiaModule1 'Fonksiyonlar.vb
             ' same row.
             For j = 2 To LastRowNumber
                 Dim ColumnData As String
-                MyForm.ProgressBar1.Value = j
-                MyForm.ProgressBar1.Increment(j)
+                MyForm.ProgressBar1.Value = j - 1
+                MyForm.ProgressBar1.Increment(1)
                 Dim NameOfGroupsJ1 As Object = .Rows(j - 1).Value
                 Dim NameOfGroupsJ2 As String
                 'kullanıcıdan boş hücre kontrolü

@@ -183,12 +183,12 @@ Partial Module SelleNiaModule1
         If BirinciKovaryet = True And CokYonluANOVA = True Then
             ' A Kovaryet label in the last listed row means an earlier run already appended the
             ' covariate row, which now counts as a level row, so the right-hand side sits at
-            ' SonSatir+1. In this branch (3, SonSatir+1) keeps the trait total, but (SonSatir+1,
-            ' 3) ends up holding the covariate total because the third write replaces the first.
+            ' SonSatir+1 and the covariate totals in the Kovaryet row and column, SonSatir.
             If Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(SonSatir, 1).Value = "Kovaryet" Then
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(SonSatir + 1, j).Value = Toplam
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(ii, SonSatir + 1).Value = Toplam
-                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(SonSatir + 1, j).Value = muKovaryetToplami
+                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(SonSatir, j).Value = muKovaryetToplami
+                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(ii, SonSatir).Value = muKovaryetToplami
             Else
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(SonSatir + 2, j).Value = Toplam
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(ii, SonSatir + 2).Value = Toplam
@@ -205,7 +205,8 @@ Partial Module SelleNiaModule1
             If Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(SonSatir, 1).Value = "Kovaryet" Then
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(SonSatir + 1, j).Value = Toplam
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(ii, SonSatir + 1).Value = Toplam
-                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(SonSatir + 1, j).Value = muKovaryetToplami
+                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(SonSatir, j).Value = muKovaryetToplami
+                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(ii, SonSatir).Value = muKovaryetToplami
             Else
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(SonSatir + 2, j).Value = Toplam
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(ii, SonSatir + 2).Value = Toplam

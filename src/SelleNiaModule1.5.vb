@@ -69,7 +69,7 @@ Partial Module SelleNiaModule1
             ' labels "A","A","B" in rows 4 to 6, D becomes {4, 6}.
             For SeriNo = 4 To BitisNo
                 MyForm.ProgressBar1.Visible = True
-                MyForm.ProgressBar1.Increment(SeriNo)
+                MyForm.ProgressBar1.Value = SeriNo
                 If SeriNo = BitisNo Then
                     GoTo Atla
                 End If
@@ -116,7 +116,7 @@ Atla:
             ' Continuing the example, rows and columns 1, 2, 3, 5 and 7 survive and give a 5 x 5
             ' matrix.
             For i = BaslangicNo To BitisNo
-                MyForm.ProgressBar1.Increment(i)
+                MyForm.ProgressBar1.Value = i
                 BuNumaralarVar = DiziIcindeBuVarmi(D, BulunanNumara, i)
 
                 If BuNumaralarVar = True Then

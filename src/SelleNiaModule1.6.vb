@@ -131,7 +131,7 @@ Partial Module SelleNiaModule1
             ' The inner coefficient part is overwritten by the inverse right after, while the
             ' labels and the right-hand-side column stay as copied.
             For sayac8 = RangeIlkHucre To SutunaYerlestirmeSayaci
-                MyForm.ProgressBar1.Increment(sayac8)
+                MyForm.ProgressBar1.Value = sayac8
                 MyForm.SmartDoEvents()
 
                 Dim VektorIlkBoyut8 As Integer
@@ -285,7 +285,7 @@ Partial Module SelleNiaModule1
             ' Labels are copied from row 3 down; rows 1 and 2 are kept for headers and summary
             ' values.
             For VektorIlkBoyut2 = 3 To DesenMatrisiToplamBoyutu
-                MyForm.ProgressBar1.Increment(VektorIlkBoyut2)
+                MyForm.ProgressBar1.Value = VektorIlkBoyut2
                 MyForm.SmartDoEvents()
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 1).Value = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(VektorIlkBoyut2, 1).Value
             Next
@@ -295,7 +295,7 @@ Partial Module SelleNiaModule1
             MyForm.ProgressBar1.Maximum = DesenMatrisiToplamBoyutu
             MyForm.ProgressBar1.Value = 0
             For VektorIlkBoyut2 = 3 To DesenMatrisiToplamBoyutu
-                MyForm.ProgressBar1.Increment(VektorIlkBoyut2)
+                MyForm.ProgressBar1.Value = VektorIlkBoyut2
                 MyForm.SmartDoEvents()
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 2).Value = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(VektorIlkBoyut2, 2).Value
             Next
@@ -317,7 +317,7 @@ Partial Module SelleNiaModule1
             ' cell, which the steps below treat as a dropped level. The inner loop exits on the
             ' first hit, so two levels sharing a label both take the first match.
             For VektorIlkBoyut2 = 3 To DesenMatrisiToplamBoyutu
-                MyForm.ProgressBar1.Increment(VektorIlkBoyut2)
+                MyForm.ProgressBar1.Value = VektorIlkBoyut2
                 MyForm.SmartDoEvents()
                 Dim Sayaç4 As Integer
                 Sayaç4 = VektorAltBoyut3
@@ -348,7 +348,7 @@ Partial Module SelleNiaModule1
             MyForm.ProgressBar1.Maximum = DesenMatrisiToplamBoyutu
             MyForm.ProgressBar1.Value = 0
             For VektorIlkBoyut2 = 4 To DesenMatrisiToplamBoyutu
-                MyForm.ProgressBar1.Increment(VektorIlkBoyut2)
+                MyForm.ProgressBar1.Value = VektorIlkBoyut2
                 MyForm.SmartDoEvents()
                 HucreBilgi = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 3).Value
                 ' An empty coefficient becomes the string "0" so the comparison below and CDbl
@@ -427,7 +427,7 @@ Sonnerdeyiz:
             ' 0. The offset comes from the nearest dropped row above, so each group's dropped
             ' level must come before its other levels. The walk stops at the covariate row.
             For VektorIlkBoyut2 = 4 To DesenMatrisiToplamBoyutu - 1
-                MyForm.ProgressBar1.Increment(VektorIlkBoyut2)
+                MyForm.ProgressBar1.Value = VektorIlkBoyut2
                 MyForm.SmartDoEvents()
 
                 If Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 1).value = "Kovaryet" Then
@@ -463,7 +463,7 @@ Sonnerdeyiz:
             ' the row-3 solution puts the constant on the same sum-to-zero basis. Example: row 3 =
             ' 10 with dropped values −2 and −1 gives 10 − (−3) = 13.
             For VektorIlkBoyut2 = 4 To DesenMatrisiToplamBoyutu - 1
-                MyForm.ProgressBar1.Increment(VektorIlkBoyut2)
+                MyForm.ProgressBar1.Value = VektorIlkBoyut2
                 MyForm.SmartDoEvents()
                 If CStr(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 3).value) = "" Then
                     Kovaryetten_b_olusalkatsayi = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 4).value
@@ -515,7 +515,7 @@ Sonnerdeyiz:
             ' DesenMatrisiToplamBoyutu-1; E3, the row-3 total, serves below as Σy in the
             ' correction term.
             For VektorIlkBoyut2 = 3 To DesenMatrisiToplamBoyutu - 1
-                MyForm.ProgressBar1.Increment(VektorIlkBoyut2)
+                MyForm.ProgressBar1.Value = VektorIlkBoyut2
                 MyForm.SmartDoEvents()
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("E" & CStr(VektorIlkBoyut2)).Value = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(VektorIlkBoyut2, DesenMatrisiToplamBoyutu).Value
                 MyForm.SmartDoEvents()
@@ -531,7 +531,7 @@ Sonnerdeyiz:
             ' Column F adds the adjusted constant to each effect, giving a fitted level value; the
             ' covariate row keeps its slope alone because it is not a level effect.
             For VektorIlkBoyut2 = 4 To DesenMatrisiToplamBoyutu - 1
-                MyForm.ProgressBar1.Increment(VektorIlkBoyut2)
+                MyForm.ProgressBar1.Value = VektorIlkBoyut2
                 MyForm.SmartDoEvents()
                 SFaktörlüHucre = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 1).value
                 If (BirinciKovaryet = True) And (SFaktörlüHucre.ToString = "Kovaryet") Then
@@ -561,7 +561,7 @@ Sonnerdeyiz:
             ' degrees of freedom. Example: groups of 3 and 4 levels give 7 − 2 = 5. A covariate
             ' row forms a group of one, adds 0 here, and is counted separately below.
             For VektorIlkBoyut2 = 4 To DesenMatrisiToplamBoyutu - 1
-                MyForm.ProgressBar1.Increment(VektorIlkBoyut2)
+                MyForm.ProgressBar1.Value = VektorIlkBoyut2
                 MyForm.SmartDoEvents()
                 If Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("A" & CStr(VektorIlkBoyut2)).Value <> Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("A" & CStr(VektorIlkBoyut2 + 1)).Value Then BulTemsilciFaktörAdiSayac3 += 1
                 YeniSayac1 += 1

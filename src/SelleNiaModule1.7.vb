@@ -15,11 +15,12 @@ Partial Module SelleNiaModule1
         Dim ss As String
 
         ' Fix truncates the floating quotient, so 28 gives iAlpha 1 and remainder 2, returning
-        ' "AB", while 26 gives 0 and 26, returning "Z".
+        ' "AB", while 26 gives 0 and 26, returning "Z". A quotient above 26 is converted the same
+        ' way, so 703 gives "AA" and "A", that is "AAA".
         iAlpha = Fix((iCol - 1) / 26)
         iRemainder = iCol - (iAlpha * 26)
         If iAlpha > 0 Then
-            ss = Chr(iAlpha + 64)
+            ss = ConvertToLetter(iAlpha)
         End If
         If iRemainder > 0 Then
             ss = ss & Chr(iRemainder + 64)
@@ -35,10 +36,12 @@ Partial Module SelleNiaModule1
     End Sub
     Function RegistryControl(ByRef MyForm As MyForm) As Boolean
         Try
-            ' A missing key or value, or denied write access, lands in the Catch and leaves the
-            ' text box unchanged.
-            Dim vt As String = Registry.LocalMachine.OpenSubKey("SOFTWARE", True).OpenSubKey("ORNEKYAZILIMEVI", True).OpenSubKey("SELLENIA2015", True).GetValue("VERITABANI").ToString
-            MyForm.TextBoxVeriTabani.Text = vt
+            ' The key is opened for reading only and closed again. A missing key or value lands in
+            ' the Catch and leaves the text box unchanged.
+            Using anahtar As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\ORNEKYAZILIMEVI\SELLENIA2015")
+                Dim vt As String = anahtar.GetValue("VERITABANI").ToString
+                MyForm.TextBoxVeriTabani.Text = vt
+            End Using
             Return True
         Catch ex As Exception
             Return False

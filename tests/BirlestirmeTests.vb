@@ -1,11 +1,11 @@
 Imports Excel = Microsoft.Office.Interop.Excel
 
 Public Class BirlestirmeTests
-    ''' <summary>Sheet "Hedef" (Kupe: tr2, TR3, TR1) and sheet "Kaynak" (Kupe, Agirlik), with the merge form open on them.</summary>
+    ''' <summary>Sheet "Hedef" (Kupe: tr2, TR3, TR1) and sheet "Kaynak" (Kupe, Agirlik, Durum), with the merge form open on them.</summary>
     Private Shared Function Hazirla(app As Excel.Application) As ZalnoRio.FrmAnahtarlaBirlestirme
         Dim kaynak = CType(app.ActiveWorkbook.Sheets.Add(), Excel.Worksheet)
         kaynak.Name = "Kaynak"
-        SayfayaYaz(kaynak, {New Object() {"Kupe", "Agirlik"}, New Object() {"TR1", 300}, New Object() {"TR2", 310}, New Object() {"TR9", 280}})
+        SayfayaYaz(kaynak, {New Object() {"Kupe", "Agirlik", "Durum"}, New Object() {"TR1", 300, "5.3"}, New Object() {"TR2", 310, "4.8"}, New Object() {"TR9", 280, "6.1"}})
         Dim f = RibbondanAc(Of ZalnoRio.FrmAnahtarlaBirlestirme)(ZalnoRio.Globals.ThisAddIn.Ribbon.BtnAnahtarlaBirleştir)
         f.cmbKaynakSayfa.SelectedItem = "Kaynak"
         f.cmbHedefSayfa.SelectedItem = "Hedef"
@@ -34,6 +34,30 @@ Public Class BirlestirmeTests
         f.btnTemizle.PerformClick()
         Assert.Null(f.dgvSonuc.DataSource)
         Assert.Equal("Toplam: 0", f.lblToplam.Text)
+        FormlariKapat()
+    End Sub
+
+    <Fact>
+    Public Sub MergeOfFieldNamedLikeTheStatusColumnKeepsItsDecimalPoint()
+        Dim app = Kitap("Hedef", New Object() {"Kupe", "Isletme"}, New Object() {"TR1", "A"})
+        Dim f = Hazirla(app)
+        f.clbAlanlar.SetItemChecked(f.clbAlanlar.Items.IndexOf("Durum"), True)
+        f.cmbHedefYazmaSutunu.Text = "Durum"
+        ' Under Turkish settings "." groups thousands: "5.3" typed there stays text, and must not be
+        ' read as 53.
+        Dim kultur = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("tr-TR")
+        Try
+            CType(app.ActiveWorkbook.Sheets("Kaynak"), Excel.Worksheet).Range("C2").Value = "5.3"
+            f.btnOnizle.PerformClick()
+            Assert.Equal({"Eşleşti", "5.3"}, {f.dgvSonuc.Rows(0).Cells("Durum").Value, f.dgvSonuc.Rows(0).Cells(3).Value})
+            Using m As New Mesajlar()
+                f.btnBirlestir.PerformClick()
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = kultur
+        End Try
+        Assert.Equal(5.3, Hucre(app, "Hedef", "C2"))
         FormlariKapat()
     End Sub
 

@@ -39,4 +39,20 @@ Public Class HasarliVeriTests
         Assert.Equal("1", f.TextBoxSatirNo.Text)
         FormlariKapat()
     End Sub
+
+    <Fact>
+    Public Sub ScanWithScreenControlTurnsRedrawBackOnAndNeedsARowNumber()
+        Dim app = Kitap("Veri", Kayitlar)
+        Dim f = RibbondanAc(Of ZalnoRio.FrmHasarliVeri)(ZalnoRio.Globals.ThisAddIn.Ribbon.Button1)
+        f.LstBoxKanakCalismaSayfasi.SelectedItem = "No"
+        f.ComboBoxVeriTipi.SelectedItem = "Sayısal"
+        f.CheckBoxEkranKontrolu.Checked = True
+        f.ButtonIncelemeBaslat.PerformClick()
+        Assert.Empty(f.LstBoxMesajlar.Items)
+        Assert.True(app.ScreenUpdating)
+        f.TextBoxSatirNo.Text = ""
+        f.ButtonIncelemeBaslat.PerformClick()
+        Assert.Empty(f.LstBoxMesajlar.Items)
+        FormlariKapat()
+    End Sub
 End Class

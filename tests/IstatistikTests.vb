@@ -25,8 +25,8 @@ Public Class IstatistikTests
     End Sub
 
     <Fact>
-    Public Sub DescriptiveStatisticsOfTextColumnReportsError()
-        Kitap("Veri", Kayitlar)
+    Public Sub DescriptiveStatisticsOfTextColumnOrSheetWithoutHeadingsReportsError()
+        Dim app = Kitap("Veri", Kayitlar)
         Dim f = RibbondanAc(Of ZalnoRio.FrmTanimlayiciIstatistik)(ZalnoRio.Globals.ThisAddIn.Ribbon.Button2)
         f.LstBoxKaynakCalismaSayfasi.SelectedItem = "Cins"
         Using m As New Mesajlar()
@@ -34,6 +34,12 @@ Public Class IstatistikTests
             Assert.StartsWith("Hesapta hata var. Veriler kategorik ya da onarım gerektiyor.", Assert.Single(m.Metinler))
         End Using
         Assert.Empty(f.ListBoxIstatistikler.Items)
+        app.ActiveWorkbook.Sheets.Add()
+        f = RibbondanAc(Of ZalnoRio.FrmTanimlayiciIstatistik)(ZalnoRio.Globals.ThisAddIn.Ribbon.Button2)
+        Using m As New Mesajlar()
+            f.ButtonTanimlayici.PerformClick()
+            Assert.Equal({"Lütfen bir sütun seçin!"}, m.Metinler)
+        End Using
         FormlariKapat()
     End Sub
 

@@ -49,6 +49,8 @@ Public Class MyFormTests
     Public Sub AnalysisWithoutTraitStopsWithNotice()
         Dim app = Kitap("Veri", Kayitlar)
         Dim f = Hazirla(Nothing)
+        ' Starting the form deletes a work sheet with Excel's alerts off; they must be on again.
+        Assert.True(app.DisplayAlerts)
         f.ButtonHesabiBaslat.PerformClick()
         Assert.Equal("Özellik Seçimi Yapın.", f.LblNotification.Text)
         Assert.Null(Hucre(app, "KatsayilarVektoru", "I3"))
@@ -117,6 +119,20 @@ Public Class MyFormTests
         ' A records gain 5.5 and B records lose 5.5.
         Assert.Equal(15.5, CDbl(Hucre(app, "VeriSayfasi", "C2")), 6)
         Assert.Equal(14.5, CDbl(Hucre(app, "VeriSayfasi", "C5")), 6)
+        FormlariKapat()
+    End Sub
+
+    <Fact>
+    Public Sub CorrectionWithAWorkSheetAlreadyGoneTurnsAlertsBackOn()
+        Dim app = Kitap("Veri", Kayitlar)
+        Using m As New Mesajlar()
+            Dim f = Hazirla("Boy", "Grup")
+            f.ButtonHesabiBaslat.PerformClick()
+            app.ActiveWorkbook.Sheets("DesenMatrisiKopyasi").Delete()
+            f.ButtonVeriyiDuzelt.PerformClick()
+            Assert.DoesNotContain("Veri Arılaştırma Tamamlandı. Asistan ayrılıyor.", m.Metinler)
+        End Using
+        Assert.True(app.DisplayAlerts)
         FormlariKapat()
     End Sub
 
