@@ -201,9 +201,11 @@ Partial Public Class MyForm
         End If
 
         ' The completion message appears only after success; the failure branch has warned above.
-        If KutuklenmisEkleIzin Then MsgBox("ANOVA SONUÇLANDI. BİR SONRAKİ ADIMA GEÇEBİLİRSİNİZ...")
+        If KutuklenmisEkleIzin Then
+            MsgBox("ANOVA SONUÇLANDI. BİR SONRAKİ ADIMA GEÇEBİLİRSİNİZ...")
 
-        If KutuklenmisEkleIzin Then OlayMesajiEkle("ANOVA SONUÇLANDI. BİR SONRAKİ ADIMA GEÇEBİLİRSİNİZ...")
+            OlayMesajiEkle("ANOVA SONUÇLANDI. BİR SONRAKİ ADIMA GEÇEBİLİRSİNİZ...")
+        End If
         Return KutuklenmisEkleIzin
     End Function
 
