@@ -6,7 +6,7 @@
 ' sira, whose new value is returned so the next factor call can continue from it.
 Imports System.Media
 
-Partial Module SelleNiaModule1 'Fonksiyonlar.vb
+Partial Module SelleNiaModule1
     ''' <summary>
     ''' Returns the last array index filled for this factor, or -1 on failure. Example: with
     ''' sira = 3 and levels X, Y, Z under factor Irk, indexes 4 to 6 receive IrkX, IrkY and
