@@ -21,8 +21,8 @@ Public Class MandaYildizRibbon1
     Private Sub Button1_Click(sender As Object, e As RibbonControlEventArgs) Handles Button1.Click
         Dim form = New MyForm()
 
-        Dim kaycik = New FrmHasarliVeri()
-        kaycik.Show()
+        Dim hasarliVeriFormu = New FrmHasarliVeri()
+        hasarliVeriFormu.Show()
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As RibbonControlEventArgs) Handles Button2.Click

@@ -34,14 +34,14 @@ Partial Public Class MyForm
         Dim IkiliKarsilastirma As Double
         Dim Ortalamaİ, Ortalamaj As Double
         Dim NSayisiİ, NSayisij As Double
-        Dim PornCo_Std_Hata, t_Degeri As Double
-        Dim clm As Long
+        Dim t_Degeri As Double
+        Dim CiktiSatiri As Long
         Dim DuzeySayisi As Long
 
         Dim birincisi As String
         Dim ikincisi As String
-        Dim dort1 As String
-        Dim dort2 As String
+        Dim Duzey1 As String
+        Dim Duzey2 As String
 
         DuzeySayisi = OrtalamalarSatirSonu - OrtalamalarSatirBasi + 1
         ' Alpha is fixed at 0.05 and split over both tails. HSD must be a positive
@@ -68,7 +68,7 @@ Partial Public Class MyForm
 
         ' The output row advances only when a new pair is written, so k distinct levels fill
         ' k(k-1)/2 rows from the first mean row; for example, 4 levels fill 6 rows.
-        clm = OrtalamalarSatirBasi
+        CiktiSatiri = OrtalamalarSatirBasi
 
         ' Holds each pair already written as "a < - > b". Both orders are checked, so B-A is
         ' skipped once A-B exists.
@@ -81,20 +81,20 @@ Partial Public Class MyForm
         For i = OrtalamalarSatirBasi To OrtalamalarSatirSonu ''Fark tablosunu matrisin alt üçgeni seklinde doldurmaya goreceksek
             For j = OrtalamalarSatirBasi To OrtalamalarSatirSonu ''i + 1 seklinde yazmali idik
                 ''Tekrar Etmemesi ICIN BENZER BIR UST UCGEN KISMI KONTROL EDILMELI...
-                dort1 = sheet.Range(DuzeylerSutunu & i).Value
-                dort2 = sheet.Range(DuzeylerSutunu & j).Value
+                Duzey1 = sheet.Range(DuzeylerSutunu & i).Value
+                Duzey2 = sheet.Range(DuzeylerSutunu & j).Value
                 ' A level is never compared with itself. Two rows that carry the same level label
                 ' are also treated as one level here.
-                If dort1 = dort2 Then Continue For
-                birincisi = dort1 & " < - > " & dort2
-                ikincisi = dort2 & " < - > " & dort1
+                If Duzey1 = Duzey2 Then Continue For
+                birincisi = Duzey1 & " < - > " & Duzey2
+                ikincisi = Duzey2 & " < - > " & Duzey1
                 If Not kntrlListe.Contains(birincisi) And Not kntrlListe.Contains(ikincisi) Then
                     kntrlListe.Add(birincisi)
                     ''Ikili adlari ekleniyor...
-                    sheet.Range(IkililerSutunBasi & clm).Value = birincisi
-                    sheet.Range(IkililerSutunBasi & clm).Font.Color = ColorTranslator.ToOle(Color.DarkBlue)
-                    sheet.Range(IkililerSutunBasi & clm).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
-                    sheet.Range(IkililerSutunBasi & clm).VerticalAlignment = Excel.XlVAlign.xlVAlignBottom
+                    sheet.Range(IkililerSutunBasi & CiktiSatiri).Value = birincisi
+                    sheet.Range(IkililerSutunBasi & CiktiSatiri).Font.Color = ColorTranslator.ToOle(Color.DarkBlue)
+                    sheet.Range(IkililerSutunBasi & CiktiSatiri).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
+                    sheet.Range(IkililerSutunBasi & CiktiSatiri).VerticalAlignment = Excel.XlVAlign.xlVAlignBottom
                     SmartDoEvents()
                     ' Value2 of an empty cell converts to 0. A count of 0 makes 1/n infinite, so
                     ' the threshold becomes infinite and the verdict is FARK YOK.
@@ -112,20 +112,19 @@ Partial Public Class MyForm
                     Dim VaryansCarpimimizinIfadesi As Double = HataKarelerOrtalaması * EstVar_Ikili_Toplami
                     ''Kökten Varyans Carpimi alinirsa Standart Hata sOrtalama bulunmus olur
                     Dim StdErrorOrt As Double = Math.Sqrt(VaryansCarpimimizinIfadesi)
-                    PornCo_Std_Hata = StdErrorOrt
                     ''Degerlendirmeye Hazir hale gelen t_Degerine Bakıyoruz
-                    t_Degeri = tCrit * PornCo_Std_Hata
-                    sheet.Range(FarkSutunu & clm).Value2 = IkiliKarsilastirma
-                    sheet.Range(tDegeriSutunu & clm).Value2 = t_Degeri
+                    t_Degeri = tCrit * StdErrorOrt
+                    sheet.Range(FarkSutunu & CiktiSatiri).Value2 = IkiliKarsilastirma
+                    sheet.Range(tDegeriSutunu & CiktiSatiri).Value2 = t_Degeri
                     ' A difference exactly equal to the threshold still counts as significant.
                     If IkiliKarsilastirma >= t_Degeri Then
-                        sheet.Range(OnemSutunu & clm).Font.Color = ColorTranslator.ToOle(Color.Red)
-                        sheet.Range(OnemSutunu & clm).Value2 = "FARK VAR"
+                        sheet.Range(OnemSutunu & CiktiSatiri).Font.Color = ColorTranslator.ToOle(Color.Red)
+                        sheet.Range(OnemSutunu & CiktiSatiri).Value2 = "FARK VAR"
                     Else
-                        sheet.Range(OnemSutunu & clm).Font.Color = ColorTranslator.ToOle(Color.Green)
-                        sheet.Range(OnemSutunu & clm).Value2 = "FARK YOK"
+                        sheet.Range(OnemSutunu & CiktiSatiri).Font.Color = ColorTranslator.ToOle(Color.Green)
+                        sheet.Range(OnemSutunu & CiktiSatiri).Value2 = "FARK YOK"
                     End If
-                    clm += 1
+                    CiktiSatiri += 1
                 End If
                 SmartDoEvents()
             Next j
