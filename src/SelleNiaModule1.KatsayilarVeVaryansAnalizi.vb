@@ -55,49 +55,43 @@ Partial Module SelleNiaModule1
         ' from 1 upward are refilled for each group.
         Dim ArrayVektor1(65000) As Double
         Dim AdimSiniri1 As Integer
-        Dim ikisersil As Integer
         Dim HucreBilgi As Object
         Dim HucreBilgi2 As String
         Dim IncreasebDegeri As Double
         Dim BulSayac As Integer
         Dim Kovaryetten_b_olusalkatsayi As Double
         Dim ixx As Integer
-        Dim Sbu_n_Degeri_testcell As Double
-        Dim Sbu_n_degeri As Double
-        Dim SBuKovaryetinOrb As Double
+        Dim HamSabit As Double
+        Dim DuzeltilmisSabit As Double
+        Dim DusenDuzeylerToplami As Double
         Dim SFaktörlüHucre As String
         Dim Toplam As Double
-        Dim BulSayac3 As Integer
-        Dim YeniSayac1 As Integer
-        Dim BulTemsilciFaktörAdiSayac3 As Integer
-        Dim YeniSayac10 As Double
-        Dim SuSayiseBirSonuc As Double
-        Dim N_Sayisi As Double
-        Dim BulSayac1 As Integer
-        Dim SBuMatrisinOrb As Integer
-        Dim BulSayac2 As Integer
-        Dim SBuKovaryetKKt As Double
+        Dim ModelSerbestlikDerecesi As Integer
+        Dim DuzeySatiriSayisi As Integer
+        Dim GrupSonuSayisi As Integer
+        Dim ModelKareToplami As Double
+        Dim ModelKareOrtalamasi As Double
+        Dim OzellikSutunu As Integer
+        Dim AranacakSutun As Integer
+        Dim VeriSonSatiri As Integer
+        Dim OzellikKareleriToplami As Double
         Dim h As Double
-        Dim IkinciHucre As Double
-        Dim YeniSayac3 As Integer
-        Dim YeniYeniSayac3 As Integer
-        Dim SKovKareleriToplami As Object
-        Dim BulbSamatris_X_x As Double
-        Dim bsq As Double
-        Dim SBunOrj As Object
-        Dim SBuMatrisinKKt As Double
-        Dim ToplamxixiFarkti As Double
+        Dim OzellikDegeri As Double
+        Dim GenelSerbestlikDerecesi As Integer
+        Dim HataSerbestlikDerecesi As Integer
+        Dim OzellikToplami As Double
+        Dim OzellikToplamiKaresi As Double
+        Dim GozlemSayisi As Object
+        Dim DuzeltilmisGenelKareToplami As Double
         Dim CikartilacakQkare As Double
-        Dim SBuKovaryetinKKt As Double
-        Dim SuSayiseBirsonucKKO As Double
-        Dim SQRT_F_VeyaKatsayi_Testi As Double
-        Dim SKullanilabilirOranDegerindekiCikar As Double
+        Dim HataKareToplami As Double
+        Dim HataKareOrtalamasi As Double
+        Dim ModelF_Degeri As Double
+        Dim ModelR2_Degeri As Double
         Dim YeniP_Degeri As Double
-        Dim SBuFaktorDegiskenVaryansUP As Double
-        Dim SBuKareOrtalamasi As Double
-        Dim VaryansBileseniHata_Sigma2 As Double
+        Dim FaktorVaryansi As Double
         Dim BuSayidaGenel_n As Double
-        Dim SBuKareOrtalamasiVaryans As Double
+        Dim HataVaryansi As Double
         Dim SSinificiKorelasyonOrani As Double
 
         ' Any exception below, including a singular block in MInverse or a non-numeric cell passed
@@ -342,7 +336,6 @@ Partial Module SelleNiaModule1
             ' group. Example: levels A (empty), B = 2 and C = 4 give (0 + 2 + 4) / 3 = 2, so A
             ' gets −2 in column 4.
             AdimSiniri1 = 1
-            ikisersil = 0
             MyForm.ProgressBar1.Visible = True
             MyForm.ProgressBar1.Minimum = 0
             MyForm.ProgressBar1.Maximum = DesenMatrisiToplamBoyutu
@@ -413,7 +406,6 @@ Sonnerdeyiz:
             Next VektorIlkBoyut2
 
             AdimSiniri1 = 1
-            ikisersil = 0
             Kovaryetten_b_olusalkatsayi = 0
 
             MyForm.ProgressBar1.Visible = True
@@ -449,11 +441,11 @@ Sonnerdeyiz:
 
             ' The solution of row 3, the first row of the reduced system, is the starting point
             ' for the adjusted constant.
-            Sbu_n_Degeri_testcell = CDbl(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(3, 3).Value)
+            HamSabit = CDbl(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(3, 3).Value)
 
-            Sbu_n_degeri = 0
+            DuzeltilmisSabit = 0
             Kovaryetten_b_olusalkatsayi = 0
-            SBuKovaryetinOrb = 0
+            DusenDuzeylerToplami = 0
 
             MyForm.ProgressBar1.Visible = True
             MyForm.ProgressBar1.Minimum = 0
@@ -467,7 +459,7 @@ Sonnerdeyiz:
                 MyForm.SmartDoEvents()
                 If CStr(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 3).value) = "" Then
                     Kovaryetten_b_olusalkatsayi = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 4).value
-                    SBuKovaryetinOrb = SBuKovaryetinOrb + Kovaryetten_b_olusalkatsayi 'Katsayılar toplanır.
+                    DusenDuzeylerToplami = DusenDuzeylerToplami + Kovaryetten_b_olusalkatsayi 'Katsayılar toplanır.
                     MyForm.SmartDoEvents()
                 End If
                 MyForm.SmartDoEvents()
@@ -477,7 +469,7 @@ Sonnerdeyiz:
             ' covariate mean is a + b × KovaryetOrtalamasi, a module-level value this routine only
             ' reads. The intercept, the mean and b are shown in row 1.
             If BirinciKovaryet = True Then
-                Kovaryet_a = (Sbu_n_Degeri_testcell - SBuKovaryetinOrb)
+                Kovaryet_a = (HamSabit - DusenDuzeylerToplami)
 
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(1, 3) = "â >> "
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(1, 4) = Kovaryet_a
@@ -486,19 +478,19 @@ Sonnerdeyiz:
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(1, 7) = "^b >>"
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(1, 8) = BirinciKovaryetKaysayisi_b
 
-                Sbu_n_degeri = Kovaryet_a + BirinciKovaryetKaysayisi_b * KovaryetOrtalamasi
+                DuzeltilmisSabit = Kovaryet_a + BirinciKovaryetKaysayisi_b * KovaryetOrtalamasi
             Else
-                Sbu_n_degeri = Sbu_n_Degeri_testcell - SBuKovaryetinOrb
-                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(2, 2).value = Sbu_n_degeri
+                DuzeltilmisSabit = HamSabit - DusenDuzeylerToplami
+                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(2, 2).value = DuzeltilmisSabit
             End If
 
             ' D3 holds the constant that the column-D sum below multiplies by E3: the intercept a
             ' with a covariate, otherwise the adjusted constant.
             If BirinciKovaryet = True Then
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(3, 4).value = Kovaryet_a
-                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(2, 2).value = Sbu_n_degeri
+                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(2, 2).value = DuzeltilmisSabit
             Else
-                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(3, 4).value = Sbu_n_degeri
+                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(3, 4).value = DuzeltilmisSabit
             End If
 
             ' Copies the title cell from the design sheet into A1.
@@ -537,7 +529,7 @@ Sonnerdeyiz:
                 If (BirinciKovaryet = True) And (SFaktörlüHucre.ToString = "Kovaryet") Then
                     Toplam = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 4).value + 0
                 Else
-                    Toplam = Sbu_n_degeri + Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 4).value
+                    Toplam = DuzeltilmisSabit + Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 4).value
                 End If
 
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("F" & CStr(VektorIlkBoyut2)).Value = Toplam
@@ -546,11 +538,11 @@ Sonnerdeyiz:
             MyForm.SmartDoEvents()
             MyForm.SmartDoEvents()
 
-            BulSayac3 = 0
-            YeniSayac10 = 0
-            SuSayiseBirSonuc = 0
-            YeniSayac1 = 0
-            BulTemsilciFaktörAdiSayac3 = 0
+            ModelSerbestlikDerecesi = 0
+            ModelKareToplami = 0
+            ModelKareOrtalamasi = 0
+            DuzeySatiriSayisi = 0
+            GrupSonuSayisi = 0
 
             MyForm.ProgressBar1.Visible = True
             MyForm.ProgressBar1.Minimum = 0
@@ -563,49 +555,47 @@ Sonnerdeyiz:
             For VektorIlkBoyut2 = 4 To DesenMatrisiToplamBoyutu - 1
                 MyForm.ProgressBar1.Value = VektorIlkBoyut2
                 MyForm.SmartDoEvents()
-                If Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("A" & CStr(VektorIlkBoyut2)).Value <> Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("A" & CStr(VektorIlkBoyut2 + 1)).Value Then BulTemsilciFaktörAdiSayac3 += 1
-                YeniSayac1 += 1
+                If Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("A" & CStr(VektorIlkBoyut2)).Value <> Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("A" & CStr(VektorIlkBoyut2 + 1)).Value Then GrupSonuSayisi += 1
+                DuzeySatiriSayisi += 1
             Next VektorIlkBoyut2
 
-            BulSayac3 = YeniSayac1 - BulTemsilciFaktörAdiSayac3
-            N_Sayisi = CDbl(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Range("C3").Value) 'n sayısı
-            BulSayac1 = 0
-            SBuMatrisinOrb = 1
+            ModelSerbestlikDerecesi = DuzeySatiriSayisi - GrupSonuSayisi
+            OzellikSutunu = 0
+            AranacakSutun = 1
 
             ' Looks for the OzellikAdi header among columns 1 to 100 of VeriSayfasi row 1;
-            ' BulSayac1 stays 0 when none matches.
+            ' OzellikSutunu stays 0 when none matches.
             Do
-                If Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Cells(1, SBuMatrisinOrb).Value = OzellikAdi Then
-                    BulSayac1 = SBuMatrisinOrb
+                If Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Cells(1, AranacakSutun).Value = OzellikAdi Then
+                    OzellikSutunu = AranacakSutun
                     Exit Do
                 End If
-                SBuMatrisinOrb = SBuMatrisinOrb + 1
-            Loop Until SBuMatrisinOrb > 100
+                AranacakSutun = AranacakSutun + 1
+            Loop Until AranacakSutun > 100
 
             ' The last filled row is found by moving up from A65000, so the trait column is read
             ' down to the last filled row of column A.
-            BulSayac2 = CInt(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Range("A65000").End(Excel.XlDirection.xlUp).Row)
-            SBuKovaryetKKt = 0
+            VeriSonSatiri = CInt(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Range("A65000").End(Excel.XlDirection.xlUp).Row)
+            OzellikKareleriToplami = 0
 
             ' Accumulates Σy² over the raw trait values, starting below the header row.
-            For h = 2 To BulSayac2
-                IkinciHucre = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Cells(h, BulSayac1).Value
-                SBuKovaryetKKt = SBuKovaryetKKt + IkinciHucre * IkinciHucre
+            For h = 2 To VeriSonSatiri
+                OzellikDegeri = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Cells(h, OzellikSutunu).Value
+                OzellikKareleriToplami = OzellikKareleriToplami + OzellikDegeri * OzellikDegeri
             Next h
 
             ' C3 of the design sheet holds n, so total degrees of freedom are n − 1, and error
             ' degrees of freedom are n − 1 minus the model's.
-            YeniSayac3 = CInt(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Range("C3").Value2 - 1)
-            YeniYeniSayac3 = YeniSayac3 - BulSayac3
-            SKovKareleriToplami = SBuKovaryetKKt
-            BulbSamatris_X_x = CDbl(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("E3").Value2)
-            bsq = BulbSamatris_X_x * BulbSamatris_X_x
-            SBunOrj = CDbl(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Range("C3").Value2)
+            GenelSerbestlikDerecesi = CInt(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Range("C3").Value2 - 1)
+            HataSerbestlikDerecesi = GenelSerbestlikDerecesi - ModelSerbestlikDerecesi
+            OzellikToplami = CDbl(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("E3").Value2)
+            OzellikToplamiKaresi = OzellikToplami * OzellikToplami
+            GozlemSayisi = CDbl(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Range("C3").Value2)
             ' Corrected total sum of squares Σy² − (Σy)²/n, with Σy taken from E3. Example: y = 2,
             ' 4, 6 gives 56 − 144/3 = 8.
-            SBuMatrisinKKt = SKovKareleriToplami - (bsq / SBunOrj)
+            DuzeltilmisGenelKareToplami = OzellikKareleriToplami - (OzellikToplamiKaresi / GozlemSayisi)
 
-            YeniSayac10 = 0
+            ModelKareToplami = 0
 
             ' Reduction in sum of squares from the fit: each adjusted solution in column D times
             ' its right-hand side in column E, summed over rows 3 to DesenMatrisiToplamBoyutu-1;
@@ -613,24 +603,23 @@ Sonnerdeyiz:
             For VektorIlkBoyut2 = 3 To DesenMatrisiToplamBoyutu - 1
                 Hucre1 = CDbl(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("D" & CStr(VektorIlkBoyut2)).Value)
                 Hucre2 = CDbl(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("E" & CStr(VektorIlkBoyut2)).Value)
-                ToplamxixiFarkti = Hucre1 * Hucre2 'Σxixi
-                YeniSayac10 = YeniSayac10 + ToplamxixiFarkti
+                ModelKareToplami = ModelKareToplami + Hucre1 * Hucre2 'Σxixi
             Next VektorIlkBoyut2
 
-            ' Removes the mean's share (Σy)²/n, using YeniSayac3 + 1 = n, which leaves the model
-            ' sum of squares.
-            CikartilacakQkare = CDbl(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("E3").Value) ^ 2 / (YeniSayac3 + 1)
-            YeniSayac10 = YeniSayac10 - CikartilacakQkare
+            ' Removes the mean's share (Σy)²/n, using GenelSerbestlikDerecesi + 1 = n, which leaves
+            ' the model sum of squares.
+            CikartilacakQkare = CDbl(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("E3").Value) ^ 2 / (GenelSerbestlikDerecesi + 1)
+            ModelKareToplami = ModelKareToplami - CikartilacakQkare
 
             ' The covariate's degree of freedom joins the model degrees of freedom before the
             ' model mean square is formed.
             If BirinciKovaryet = True Then
-                BulSayac3 = BulSayac3 + 1
+                ModelSerbestlikDerecesi = ModelSerbestlikDerecesi + 1
             End If
 
-            SuSayiseBirSonuc = YeniSayac10 / BulSayac3
+            ModelKareOrtalamasi = ModelKareToplami / ModelSerbestlikDerecesi
             ' Error sum of squares is what the model leaves of the corrected total.
-            SBuKovaryetinKKt = SBuMatrisinKKt - YeniSayac10
+            HataKareToplami = DuzeltilmisGenelKareToplami - ModelKareToplami
             KovaryetKarelerToplami = 0
 
             If BirinciKovaryet = True Then
@@ -651,19 +640,19 @@ Sonnerdeyiz:
             End If
 
             ' The covariate also takes one degree of freedom away from error.
-            If BirinciKovaryet = True Then YeniYeniSayac3 = YeniYeniSayac3 - 1
+            If BirinciKovaryet = True Then HataSerbestlikDerecesi = HataSerbestlikDerecesi - 1
 
-            SuSayiseBirsonucKKO = SBuKovaryetinKKt / YeniYeniSayac3
+            HataKareOrtalamasi = HataKareToplami / HataSerbestlikDerecesi
             ' Model F is the model mean square over the error mean square, and R² below is the
             ' model's share of the corrected total.
-            SQRT_F_VeyaKatsayi_Testi = SuSayiseBirSonuc / SuSayiseBirsonucKKO
+            ModelF_Degeri = ModelKareOrtalamasi / HataKareOrtalamasi
 
-            SKullanilabilirOranDegerindekiCikar = YeniSayac10 / SBuMatrisinKKt
+            ModelR2_Degeri = ModelKareToplami / DuzeltilmisGenelKareToplami
             ' The factor F is computed on every run from the factor mean-square field, but it is
             ' written to the table only for a one-way layout with a covariate.
-            BuFaktorF_degeri = BuFaktorKarelerOrtalaması / SuSayiseBirsonucKKO
+            BuFaktorF_degeri = BuFaktorKarelerOrtalaması / HataKareOrtalamasi
             If BirinciKovaryet = True Then
-                BirinciKovaryetF_degeri = KovaryetKarelerOrtalaması / SuSayiseBirsonucKKO
+                BirinciKovaryetF_degeri = KovaryetKarelerOrtalaması / HataKareOrtalamasi
             End If
 
             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Activate()
@@ -696,8 +685,8 @@ Sonnerdeyiz:
             End If
 
             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("H2") = "S.D."
-            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("H3") = YeniSayac3
-            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("H4") = BulSayac3
+            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("H3") = GenelSerbestlikDerecesi
+            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("H4") = ModelSerbestlikDerecesi
 
             If BirinciKovaryet = True And TekYonluANOVA = True Then
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("H6") = BuFaktorSerbestlikDerecesi
@@ -709,14 +698,14 @@ Sonnerdeyiz:
             End If
 
             If BirinciKovaryet = True Then
-                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("H5") = YeniYeniSayac3
+                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("H5") = HataSerbestlikDerecesi
             Else
-                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("H5") = YeniYeniSayac3
+                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("H5") = HataSerbestlikDerecesi
             End If
 
             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("I2") = "K.T."
-            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("I3") = SBuMatrisinKKt
-            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("I4") = YeniSayac10
+            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("I3") = DuzeltilmisGenelKareToplami
+            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("I4") = ModelKareToplami
 
             ' The Else branches here only rewrite the error label in G5, so nothing else changes
             ' when the flags are off.
@@ -736,16 +725,16 @@ Sonnerdeyiz:
             End If
 
             If BirinciKovaryet = True Then
-                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("I5") = SBuKovaryetinKKt
+                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("I5") = HataKareToplami
             Else
-                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("I5") = SBuKovaryetinKKt
+                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("I5") = HataKareToplami
             End If
 
             MyForm.SmartDoEvents()
 
             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("J2") = "K.O."
             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("J3") = ""
-            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("J4") = SuSayiseBirSonuc
+            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("J4") = ModelKareOrtalamasi
 
             If BirinciKovaryet = True And TekYonluANOVA = True Then 'Tekyönlü ANOVA ile hesaplanıyorsa..
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("J6").value = BuFaktorKarelerOrtalaması
@@ -757,9 +746,9 @@ Sonnerdeyiz:
             End If
 
             If BirinciKovaryet = True Then
-                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("J5") = SuSayiseBirsonucKKO
+                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("J5") = HataKareOrtalamasi
             Else
-                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("J5") = SuSayiseBirsonucKKO
+                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("J5") = HataKareOrtalamasi
             End If
             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Activate()
             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells.Select()
@@ -769,7 +758,7 @@ Sonnerdeyiz:
             MyForm.SmartDoEvents()
 
             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("K2") = "F Degeri"
-            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("K4") = SQRT_F_VeyaKatsayi_Testi
+            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("K4") = ModelF_Degeri
 
             If BirinciKovaryet = True And TekYonluANOVA = True Then 'Tekyönlü ANOVA ile hesaplanıyorsa..
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("K6") = BuFaktorF_degeri
@@ -784,23 +773,23 @@ Sonnerdeyiz:
 
             ' FDist gives the right-tail probability of F for the given numerator and denominator
             ' degrees of freedom; Format rounds it to 12 decimals before it is written.
-            YeniP_Degeri = Globals.ThisAddIn.Application.WorksheetFunction.FDist(SQRT_F_VeyaKatsayi_Testi, BulSayac3, YeniYeniSayac3)
+            YeniP_Degeri = Globals.ThisAddIn.Application.WorksheetFunction.FDist(ModelF_Degeri, ModelSerbestlikDerecesi, HataSerbestlikDerecesi)
             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("L4") = Format(CDbl(YeniP_Degeri), "0.000000000000")
 
             If BirinciKovaryet = True And TekYonluANOVA = True Then 'Tekyönlü ANOVA ile hesaplanıyorsa..
-                BuFaktor_P_Degeri = Globals.ThisAddIn.Application.WorksheetFunction.FDist(BuFaktorF_degeri, BuFaktorSerbestlikDerecesi, YeniYeniSayac3)
+                BuFaktor_P_Degeri = Globals.ThisAddIn.Application.WorksheetFunction.FDist(BuFaktorF_degeri, BuFaktorSerbestlikDerecesi, HataSerbestlikDerecesi)
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("L6") = Format(CDbl(BuFaktor_P_Degeri), "0.000000000000")
-                BirinciKovaryet_P_Degeri = Globals.ThisAddIn.Application.WorksheetFunction.FDist(CDbl(BirinciKovaryetF_degeri), BirinciKovaryetSerbestlikDerecesi, YeniYeniSayac3)
+                BirinciKovaryet_P_Degeri = Globals.ThisAddIn.Application.WorksheetFunction.FDist(CDbl(BirinciKovaryetF_degeri), BirinciKovaryetSerbestlikDerecesi, HataSerbestlikDerecesi)
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("L7") = Format(CDbl(BirinciKovaryet_P_Degeri), "0.000000000000")
             End If
 
             If BirinciKovaryet = True And CokYonluANOVA = True Then 'Çokyönlü ANOVA ile hesaplanıyorsa..
-                BirinciKovaryet_P_Degeri = Globals.ThisAddIn.Application.WorksheetFunction.FDist(CDbl(BirinciKovaryetF_degeri), BirinciKovaryetSerbestlikDerecesi, YeniYeniSayac3)
+                BirinciKovaryet_P_Degeri = Globals.ThisAddIn.Application.WorksheetFunction.FDist(CDbl(BirinciKovaryetF_degeri), BirinciKovaryetSerbestlikDerecesi, HataSerbestlikDerecesi)
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("L6") = Format(CDbl(BirinciKovaryet_P_Degeri), "0.000000000000")
             End If
 
             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("M2") = "R2"
-            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("M4") = SKullanilabilirOranDegerindekiCikar
+            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("M4") = ModelR2_Degeri
 
             MyForm.SmartDoEvents()
 
@@ -813,21 +802,19 @@ Sonnerdeyiz:
             If MyForm.TxtBoxRandomFaktor.Text <> "" Then
                 MyForm.EsitOlmayanAltSinifSayilarindaGenel_N = (1 / (MyForm.NumberOfGroups_k - 1)) * (MyForm.Toplam_ni - MyForm.Toplam_ni2 / MyForm.Toplam_ni)
                 BuSayidaGenel_n = MyForm.EsitOlmayanAltSinifSayilarindaGenel_N
-                SBuKareOrtalamasi = SuSayiseBirSonuc
-                VaryansBileseniHata_Sigma2 = SuSayiseBirsonucKKO
-                SBuKareOrtalamasiVaryans = SuSayiseBirsonucKKO
-                SBuFaktorDegiskenVaryansUP = (SuSayiseBirSonuc - SuSayiseBirsonucKKO) / BuSayidaGenel_n
-                SSinificiKorelasyonOrani = SBuFaktorDegiskenVaryansUP / (SBuKareOrtalamasiVaryans + SBuFaktorDegiskenVaryansUP)
+                HataVaryansi = HataKareOrtalamasi
+                FaktorVaryansi = (ModelKareOrtalamasi - HataKareOrtalamasi) / BuSayidaGenel_n
+                SSinificiKorelasyonOrani = FaktorVaryansi / (HataVaryansi + FaktorVaryansi)
                 ' This block runs after the table, so its label in I6 and its value in J7 replace
                 ' what the covariate rows placed there.
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("I6") = "Varyans Bileşenleri"
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("I6").Font.Color = System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.DarkBlue)
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("I10") = "Toplam Varyans"
-                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("J10") = SBuKareOrtalamasiVaryans + SBuFaktorDegiskenVaryansUP
+                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("J10") = HataVaryansi + FaktorVaryansi
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("I9") = "Hata Varyansı"
-                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("J9") = SBuKareOrtalamasiVaryans
+                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("J9") = HataVaryansi
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("I8") = "Faktor kaynaklı varyans"
-                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("J8") = SBuFaktorDegiskenVaryansUP
+                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("J8") = FaktorVaryansi
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("I7") = "n sayisi"
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("J7") = BuSayidaGenel_n
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("I11") = "Sınıf içi korelasyon"
