@@ -26,11 +26,10 @@ Partial Module SelleNiaModule1
         Dim SarrayKopyalama As Object
         Dim VektorIlkBoyut As Integer
         Dim VektorAltBoyut3 As Integer
-        Dim SBuMatrisinTransponulu As Object
-        Dim SDuzMatris As Object
+        Dim KatsayiBlogu As Object
+        Dim KatsayiBlogununTersi As Object
         Dim VektorSutunBoyutu As Integer
         Dim VektorSatirBoyut As Integer
-        Dim VektorSatirBoyut4 As Integer
         Dim TersMatris As Object
         Dim SagTarafVektoru As Object
         Dim KatsayiSonucu As Object
@@ -39,27 +38,27 @@ Partial Module SelleNiaModule1
         Dim SütunNumarasi As Integer
         Dim YenidenSütunNumarasi As Integer
         Dim SCol As Integer
-        Dim Str60 As String
-        Dim SFaktorKareleriToplami As Object
-        Dim SKolonKareleriToplami As Object
+        Dim SatirEtiketi As String
+        Dim FaktorTersBlogu As Object
+        Dim FaktorCozumleri As Object
         Dim BuMatrisinTransponulu As Object
-        Dim SDummuyDegisken2 As Object
-        Dim SDummuyDegisken3 As Object
+        Dim FaktorTersBlogununTersi As Object
+        Dim AraCarpim As Object
         Dim SFaktorKareleriToplamiBirMatris As Object
         Dim KarelerToplamiOrani As Double
-        Dim VektorIlkBoyut1, VektorIlkBoyut2, VektorAltBoyut1 As Integer
+        Dim VektorIlkBoyut2 As Integer
         Dim Ara2 As Integer
-        Dim OgularinAdi As String
+        Dim IndirgenmisDuzeyAdi As String
         Dim FaktorAdi As String
         ' Holds one factor group's column-3 values while the back-fill loop walks its rows; slots
         ' from 1 upward are refilled for each group.
         Dim ArrayVektor1(65000) As Double
         Dim AdimSiniri1 As Integer
         Dim HucreBilgi As Object
-        Dim HucreBilgi2 As String
-        Dim IncreasebDegeri As Double
+        Dim DusenDuzeyAdi As String
+        Dim GrupToplami As Double
         Dim BulSayac As Integer
-        Dim Kovaryetten_b_olusalkatsayi As Double
+        Dim DusenDuzeyDegeri As Double
         Dim ixx As Integer
         Dim HamSabit As Double
         Dim DuzeltilmisSabit As Double
@@ -101,7 +100,7 @@ Partial Module SelleNiaModule1
             ' Reset on every call so the caller reads only this run's outcome; only the outer
             ' Catch sets it back to True.
             GenelHata = False
-            HucreBilgi2 = ""
+            DusenDuzeyAdi = ""
 
             ' The output sheet is wiped first so nothing from an earlier, larger system remains
             ' beyond the new block.
@@ -128,10 +127,7 @@ Partial Module SelleNiaModule1
                 MyForm.ProgressBar1.Value = sayac8
                 MyForm.SmartDoEvents()
 
-                Dim VektorIlkBoyut8 As Integer
-                VektorIlkBoyut8 = SutunaYerlestirmeSayaci
-
-                For sayac2 = RangeIlkHucre To VektorIlkBoyut8
+                For sayac2 = RangeIlkHucre To SutunaYerlestirmeSayaci
                     Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisi").Activate()
                     MyForm.SmartDoEvents()
                     SarrayKopyalama = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisi").Cells(sayac2, sayac8).Value2
@@ -152,16 +148,16 @@ Partial Module SelleNiaModule1
             ' The range is taken from DusukDesenMatrisi itself; MInverse raises an error here if
             ' the block is singular, for example when two factor levels carry identical columns,
             ' which is the case the outer Catch's message warns about.
-            SBuMatrisinTransponulu = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisi").Range(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisi").Cells(VektorIlkBoyut, VektorIlkBoyut), Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisi").Cells(VektorAltBoyut3, VektorAltBoyut3))
+            KatsayiBlogu = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisi").Range(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisi").Cells(VektorIlkBoyut, VektorIlkBoyut), Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisi").Cells(VektorAltBoyut3, VektorAltBoyut3))
             MyForm.SmartDoEvents()
-            SDuzMatris = Globals.ThisAddIn.Application.Application.WorksheetFunction.MInverse(SBuMatrisinTransponulu)
+            KatsayiBlogununTersi = Globals.ThisAddIn.Application.Application.WorksheetFunction.MInverse(KatsayiBlogu)
             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Activate()
             MyForm.OlayMesajiEkle("İndirgenmiş desen matrisi tersinin alınması işlemini başlatıyorum. (Bekleyin..)")
             MyForm.SmartDoEvents()
             ' Writes the inverse over the copied coefficients in the same block, so from here on
             ' DusukDesenMatrisiTersi holds the inverse from C3 onward and the original right-hand
             ' side in column SutunaYerlestirmeSayaci.
-            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Range(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Cells(VektorIlkBoyut, VektorIlkBoyut), Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Cells(VektorAltBoyut3, VektorAltBoyut3)).FormulaArray = SDuzMatris
+            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Range(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Cells(VektorIlkBoyut, VektorIlkBoyut), Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Cells(VektorAltBoyut3, VektorAltBoyut3)).FormulaArray = KatsayiBlogununTersi
             MyForm.SmartDoEvents()
 
             MyForm.OlayMesajiEkle("İndirgenmiş desen matrisi tersinin alınması işlemleri tamamlandı. (Bekleyin..)")
@@ -175,7 +171,6 @@ Partial Module SelleNiaModule1
             VektorSutunBoyutu = SutunaYerlestirmeSayaci + 1
             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Cells(2, VektorSutunBoyutu).Value = "^" & "KATSAYILAR"
             VektorSatirBoyut = 3
-            VektorSatirBoyut4 = SutunaYerlestirmeSayaci - 1
 
             TersMatris = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Range(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Cells(VektorIlkBoyut, VektorIlkBoyut), Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Cells(VektorAltBoyut3, VektorAltBoyut3))
             SagTarafVektoru = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Range(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Cells(VektorIlkBoyut, SutunaYerlestirmeSayaci), Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Cells(VektorAltBoyut3, SutunaYerlestirmeSayaci))
@@ -208,8 +203,8 @@ Partial Module SelleNiaModule1
                 ' not stop at a match, so if the label appears more than once the last one wins,
                 ' and if it never appears SütunNumarasi stays 0.
                 For SCol = 4 To SutunaYerlestirmeSayaci
-                    Str60 = CStr(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Cells(SCol + 1, 1).Value)
-                    If Str60 = "Kovaryet" Then
+                    SatirEtiketi = CStr(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Cells(SCol + 1, 1).Value)
+                    If SatirEtiketi = "Kovaryet" Then
                         SütunNumarasi = SCol
                         YenidenSütunNumarasi = SCol
                     End If
@@ -220,16 +215,16 @@ Partial Module SelleNiaModule1
                     ' For a one-way layout the factor's levels occupy rows and columns 4 to
                     ' SütunNumarasi, so this is the factor's square block of the inverse and the
                     ' matching slice of the solution column.
-                    SFaktorKareleriToplami = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Range(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Cells(SatirNumarasi, YenidenSatirNumarasi), Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Cells(SütunNumarasi, YenidenSütunNumarasi))
-                    SKolonKareleriToplami = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Range(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Cells(SatirNumarasi, VektorSutunBoyutu), Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Cells(SütunNumarasi, VektorSutunBoyutu))
+                    FaktorTersBlogu = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Range(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Cells(SatirNumarasi, YenidenSatirNumarasi), Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Cells(SütunNumarasi, YenidenSütunNumarasi))
+                    FaktorCozumleri = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Range(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Cells(SatirNumarasi, VektorSutunBoyutu), Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Cells(SütunNumarasi, VektorSutunBoyutu))
 
                     ' Computes the factor sum of squares as the quadratic form bᵀ·C⁻¹·b, where C
                     ' is the factor's block of the inverse and b its solutions; Transpose turns
                     ' the column into a row so the two MMult calls reduce to a single value.
-                    BuMatrisinTransponulu = Globals.ThisAddIn.Application.Application.WorksheetFunction.Transpose(SKolonKareleriToplami)
-                    SDummuyDegisken2 = Globals.ThisAddIn.Application.Application.WorksheetFunction.MInverse(SFaktorKareleriToplami)
-                    SDummuyDegisken3 = Globals.ThisAddIn.Application.Application.WorksheetFunction.MMult(BuMatrisinTransponulu, SDummuyDegisken2)
-                    SFaktorKareleriToplamiBirMatris = Globals.ThisAddIn.Application.Application.WorksheetFunction.MMult(SDummuyDegisken3, SKolonKareleriToplami)
+                    BuMatrisinTransponulu = Globals.ThisAddIn.Application.Application.WorksheetFunction.Transpose(FaktorCozumleri)
+                    FaktorTersBlogununTersi = Globals.ThisAddIn.Application.Application.WorksheetFunction.MInverse(FaktorTersBlogu)
+                    AraCarpim = Globals.ThisAddIn.Application.Application.WorksheetFunction.MMult(BuMatrisinTransponulu, FaktorTersBlogununTersi)
+                    SFaktorKareleriToplamiBirMatris = Globals.ThisAddIn.Application.Application.WorksheetFunction.MMult(AraCarpim, FaktorCozumleri)
 
                     Try
                         ' The product is 1 × 1; the code accepts a two-dimensional array, a
@@ -269,9 +264,7 @@ Partial Module SelleNiaModule1
             Globals.ThisAddIn.Application.Selection.Clear()
             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(1, 1).Select()
 
-            VektorIlkBoyut1 = 1
             VektorIlkBoyut2 = 3
-            VektorAltBoyut1 = DesenMatrisiToplamBoyutu
             MyForm.ProgressBar1.Visible = True
             MyForm.ProgressBar1.Minimum = 0
             MyForm.ProgressBar1.Maximum = DesenMatrisiToplamBoyutu
@@ -313,12 +306,10 @@ Partial Module SelleNiaModule1
             For VektorIlkBoyut2 = 3 To DesenMatrisiToplamBoyutu
                 MyForm.ProgressBar1.Value = VektorIlkBoyut2
                 MyForm.SmartDoEvents()
-                Dim Sayaç4 As Integer
-                Sayaç4 = VektorAltBoyut3
-                For Ara2 = 3 To Sayaç4
-                    OgularinAdi = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Cells(Ara2, 2).Value
+                For Ara2 = 3 To VektorAltBoyut3
+                    IndirgenmisDuzeyAdi = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Cells(Ara2, 2).Value
                     FaktorAdi = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 2).Value
-                    If OgularinAdi = FaktorAdi Then
+                    If IndirgenmisDuzeyAdi = FaktorAdi Then
                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 3).Value = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DusukDesenMatrisiTersi").Cells(Ara2, VektorSutunBoyutu).Value
                         MyForm.SmartDoEvents()
                         Exit For
@@ -331,7 +322,7 @@ Partial Module SelleNiaModule1
 
             ' Back-fills dropped levels so each factor's effects sum to zero. Rows are walked in
             ' order and the current group's column-3 values are kept in ArrayVektor1, with an
-            ' empty cell counted as 0 and its label remembered in HucreBilgi2. On a group's last
+            ' empty cell counted as 0 and its label remembered in DusenDuzeyAdi. On a group's last
             ' row, found where column 1 changes, the dropped level gets minus the mean of the
             ' group. Example: levels A (empty), B = 2 and C = 4 give (0 + 2 + 4) / 3 = 2, so A
             ' gets −2 in column 4.
@@ -348,7 +339,7 @@ Partial Module SelleNiaModule1
                 ' treat it as zero; its label marks the level that must be back-filled.
                 If CStr(HucreBilgi) = "" Then HucreBilgi = "0"
                 If HucreBilgi = "0" Then
-                    HucreBilgi2 = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 2).Value
+                    DusenDuzeyAdi = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 2).Value
                 End If
 
                 ArrayVektor1(AdimSiniri1) = CDbl(HucreBilgi)
@@ -367,7 +358,7 @@ Partial Module SelleNiaModule1
                             GoTo Sonnerdeyiz
                         End If
                     End If
-                    IncreasebDegeri = 0
+                    GrupToplami = 0
                     MyForm.SmartDoEvents()
 
                     ' Zero entries add nothing to the sum, but AdimSiniri1 still counts them, so
@@ -376,18 +367,18 @@ Partial Module SelleNiaModule1
                         If ArrayVektor1(BulSayac) = 0 Then
 
                         Else
-                            IncreasebDegeri = IncreasebDegeri + (ArrayVektor1(BulSayac))
+                            GrupToplami = GrupToplami + (ArrayVektor1(BulSayac))
                         End If
                         MyForm.SmartDoEvents()
                     Next BulSayac
 
-                    Kovaryetten_b_olusalkatsayi = -1 * (IncreasebDegeri / AdimSiniri1)
+                    DusenDuzeyDegeri = -1 * (GrupToplami / AdimSiniri1)
                     ' Searches the whole column for the remembered label and writes the result
                     ' there in bold dark blue; the jump skips the increment so the counter starts
                     ' again at 1 for the next group.
                     For ixx = 4 To DesenMatrisiToplamBoyutu
-                        If Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(ixx, 2).value = HucreBilgi2 Then
-                            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(ixx, 4).value = Kovaryetten_b_olusalkatsayi 'Gerçek Katsayılar
+                        If Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(ixx, 2).value = DusenDuzeyAdi Then
+                            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(ixx, 4).value = DusenDuzeyDegeri 'Gerçek Katsayılar
                             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(ixx, 4).Font.Color = System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.DarkBlue)
                             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(ixx, 4).Font.Bold = True
                             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(ixx, 4).Font.Color = Excel.XlRgbColor.rgbDarkBlue
@@ -406,7 +397,7 @@ Sonnerdeyiz:
             Next VektorIlkBoyut2
 
             AdimSiniri1 = 1
-            Kovaryetten_b_olusalkatsayi = 0
+            DusenDuzeyDegeri = 0
 
             MyForm.ProgressBar1.Visible = True
             MyForm.ProgressBar1.Minimum = 0
@@ -427,11 +418,11 @@ Sonnerdeyiz:
                 End If
 
                 If CStr(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 3).value) = "" Then
-                    Kovaryetten_b_olusalkatsayi = CDbl(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 4).value)
+                    DusenDuzeyDegeri = CDbl(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 4).value)
                 End If
 
                 If CStr(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 3).value) <> "" Then
-                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 4).value = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 3).value + Kovaryetten_b_olusalkatsayi
+                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 4).value = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 3).value + DusenDuzeyDegeri
                     Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 4).Cells.Font.Bold = True
                     Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 4).Cells.Font.Color = Excel.XlRgbColor.rgbDarkBlue
                 End If
@@ -444,7 +435,7 @@ Sonnerdeyiz:
             HamSabit = CDbl(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(3, 3).Value)
 
             DuzeltilmisSabit = 0
-            Kovaryetten_b_olusalkatsayi = 0
+            DusenDuzeyDegeri = 0
             DusenDuzeylerToplami = 0
 
             MyForm.ProgressBar1.Visible = True
@@ -458,8 +449,8 @@ Sonnerdeyiz:
                 MyForm.ProgressBar1.Value = VektorIlkBoyut2
                 MyForm.SmartDoEvents()
                 If CStr(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 3).value) = "" Then
-                    Kovaryetten_b_olusalkatsayi = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 4).value
-                    DusenDuzeylerToplami = DusenDuzeylerToplami + Kovaryetten_b_olusalkatsayi 'Katsayılar toplanır.
+                    DusenDuzeyDegeri = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 4).value
+                    DusenDuzeylerToplami = DusenDuzeylerToplami + DusenDuzeyDegeri 'Katsayılar toplanır.
                     MyForm.SmartDoEvents()
                 End If
                 MyForm.SmartDoEvents()
