@@ -23,11 +23,10 @@ Partial Module SelleNiaModule1
         Dim Ornekv(65000) As String, Ornekb(65000) As String, Ornekf(65000) As String, Ornekf2(65000) As String, Ornekgozlem(65000) As String
 
         Dim sutbasla, satbasla, i, t As Integer
-        Dim satsay, sutsay, trc As Integer, mySayfa, Faktorsay As Integer, vFaktors As String
-        Dim MyX, x2, MyNew, Hucre, NewHucre As Excel.Range
-        Dim bslhf, mySatirsay As Integer, ayr As Integer
-        Dim myname As String, zz As String, cel As String, bifak As String, ToplamSutun As Long
-        Dim v As Long, b As Long
+        Dim trc As Integer, Faktorsay As Integer
+        Dim mySatirsay As Integer, ayr As Integer
+        Dim zz As String, cel As String, ToplamSutun As Long
+        Dim v As Long
 
         GenelHata = False
         ExcelKontrolBaslat()
@@ -67,35 +66,31 @@ Partial Module SelleNiaModule1
         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(satbasla, sutbasla - 1) = "mu"
         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(satbasla - 1, sutbasla) = "mu"
         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(satbasla - 2, sutbasla) = "mu"
-        satsay = satbasla + 1 : sutsay = sutbasla + 1
         MyForm.SmartDoEvents()
         ' When called from the ANOVA step, collection and header writing are skipped. trc then
         ' keeps its default of 0, and that value is later passed as the factor count.
         If AnovadanGel = True Then GoTo diltaraf
         trc = 0
-        mySayfa = 0
         t = 0
-        Dim Basla As String = "A"
         ' VA!A1 holds the number of factors, and their names are listed below it starting at A2.
-        Dim BVFaktors As Integer = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VA").Cells(1, 1).Value
+        Dim FaktorSayisi As Integer = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VA").Cells(1, 1).Value
         MyForm.OlayMesajiEkle("Desen matrisi için Faktor ve alt düzeyler hazırlanıyor.")
         MyForm.ListBoxOlaylar.SelectedIndex = MyForm.ListBoxOlaylar.Items.Count - 1
         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VA").Activate()
         MyForm.SmartDoEvents()
-        For t = 0 To BVFaktors - 1
-            Dim mbslika As String = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VA").Cells(t + 2, 1).Value
-            Basla = "A"
-            Dim MyX2 As Excel.Range = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Range("A1", "Z1")
+        For t = 0 To FaktorSayisi - 1
+            Dim FaktorBasligi As String = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VA").Cells(t + 2, 1).Value
+            Dim BaslikSatiri As Excel.Range = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Range("A1", "Z1")
             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VA").Activate()
             MyForm.SmartDoEvents()
             ' An exact, whole-cell match is required. A name that is not found is skipped without
             ' a message.
-            Dim Hcre As Excel.Range = MyX2.Find(mbslika, , Excel.XlFindLookIn.xlValues, Excel.XlLookAt.xlWhole, , Excel.XlSearchDirection.xlNext)
-            If Not Hcre Is Nothing Then
-                Dim mysut As String = ConvertToLetter(Hcre.Column) ' Excel sütun adı (ör. "A")
+            Dim FaktorHucresi As Excel.Range = BaslikSatiri.Find(FaktorBasligi, , Excel.XlFindLookIn.xlValues, Excel.XlLookAt.xlWhole, , Excel.XlSearchDirection.xlNext)
+            If Not FaktorHucresi Is Nothing Then
+                Dim FaktorSutunHarfi As String = ConvertToLetter(FaktorHucresi.Column) ' Excel sütun adı (ör. "A")
                 ' trc is passed in and returned, so the level count accumulates across all factors
                 ' into the same arrays.
-                trc = FindFactorSubGroupNames(MyForm, mysut, trc, Ornekf, Ornekgozlem, Ornekb, Ornekf2, Ornekv)
+                trc = FindFactorSubGroupNames(MyForm, FaktorSutunHarfi, trc, Ornekf, Ornekgozlem, Ornekb, Ornekf2, Ornekv)
                 ' A return of -1 together with GenelHata marks failure. The flag is cleared before
                 ' leaving so that the next run starts clean.
                 If trc = -1 And GenelHata = True Then DesenMatrisiOlusturma = False : GenelHata = False : GoTo hata

@@ -40,23 +40,21 @@ Partial Module SelleNiaModule1
 
         Dim SonSatir, ArananSatir, ArananSutun, FaktorSutunu, ArananSatir23, SagSonFilitrelenmis As Integer
         Dim OncekiData, GecerliData, ArananDeger, KaralamaDegeri, OncekiDeger, NihaiData As String
-        Dim ArananSutunHarfi, ArananSutunHarfi2, ArananSutunHarfi3 As String
+        Dim BirinciDuzeyEtiketi, BirinciDuzeyDegeri, IkinciDuzeyEtiketi As String
         Dim IlkFaktorunDuzeyi, ArananFaktorunDuzeyi, NihaiBirinciFaktor, NihaiIkinciFaktor As String
         Dim IlkFaktorSutunu, IkinciFaktorSutunu As Integer
         Dim IlkFaktorAktifHucre, IkinciFaktorAktifHucre, SatirFaktorAdi, SatirFaktorDuzeyi As String
         Dim IlkFaktorSolSonHarfliAdres, IkiFaktorSolSonHarfliAdres, SolSonHarfliAdres As String
-        Dim AranacakToplamHucre2, AranacakToplamHucre3, FilitrelenmisLastColumn, SonrakindenBasla As String
+        Dim AranacakToplamHucre2, AranacakToplamHucre3, FilitrelenmisLastColumn As String
         Dim Kovaryet_IlkFaktorunDuzeyi, Kovaryet_IkinciFaktorunDuzeyi As String
-        Dim OlduYazdi, AnaDongu, Mutabakat As Boolean
+        Dim AnaDongu, Mutabakat As Boolean
         Dim SonFaktor, SiraNumarasi As Long
-        Dim AaranBetwenn As Excel.Range
+        Dim SonrakiDuzeyHucresi As Excel.Range
         Dim LSonHucre, RSonHucre As Excel.Range
         Dim Toplam, IlkFaktorSolSonToplam3, yyy As Double
         Dim OrtakGozlemSayisi, GecerliGozlemSayisi, ortak_gozlem_SayisiSon23, OncekiDataUzunlugu As Integer
         Dim DuzeyBelirteciveOrtakGozlemSatiriVarligi As Integer
         Dim SatirdanSonra, KarOnTanimlanan As Integer
-        Dim KovaryetDegerleri() As Double
-        Dim SodaNumarasi As Integer
         ' The trait heading is searched only in A1:Z1, as a whole-cell match on cell values. Excel
         ' saves these Find settings, and the Find in the pair loop reuses them because it passes
         ' no LookAt or LookIn.
@@ -158,10 +156,6 @@ Partial Module SelleNiaModule1
             OncekiData = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(k, 1).Value
             If OncekiData = "" Then
                 SonSatir = k - 1
-                If BirinciKovaryet = True Then
-                    ReDim KovaryetDegerleri(SonSatir)
-                    SodaNumarasi = 0
-                End If
                 Exit For
             End If
         Next
@@ -277,7 +271,6 @@ Partial Module SelleNiaModule1
 
                 OrtakGozlemSayisi = 0
                 Toplam = 0
-                OlduYazdi = False
                 MyForm.ProgressBar1.Visible = True
 
 
@@ -373,7 +366,6 @@ Partial Module SelleNiaModule1
                         KovaryetToplamSonuclari.Add(KovaryetToplami)
                     End If
                     GecerliGozlemSayisi = CInt(Globals.ThisAddIn.Application.WorksheetFunction.Subtotal(102, Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Range(IlkFaktorSolSonHarfliAdres & ":" & IlkFaktorSolSonHarfliAdres)))
-                    SonrakindenBasla = IlkFaktorunDuzeyi
                     Mutabakat = True
                     Globals.ThisAddIn.Application.Selection.Copy()
                     MyForm.SmartDoEvents()
@@ -738,76 +730,76 @@ Partial Module SelleNiaModule1
                         MyForm.Label1.Text = i.ToString
 
                         If AnaDongu = False Then
-                            ArananSutunHarfi = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Cells(i, IlkFaktorSutunu).Value
+                            BirinciDuzeyEtiketi = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Cells(i, IlkFaktorSutunu).Value
                         End If
                         If AnaDongu = True Then
-                            ArananSutunHarfi = Kovaryet_IlkFaktorunDuzeyi
+                            BirinciDuzeyEtiketi = Kovaryet_IlkFaktorunDuzeyi
                         End If
 
                         If AnaDongu = False Then
-                            ArananSutunHarfi2 = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Cells(i, IlkFaktorSutunu).Value
+                            BirinciDuzeyDegeri = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Cells(i, IlkFaktorSutunu).Value
                         End If
 
                         If AnaDongu = True Then
-                            ArananSutunHarfi2 = Kovaryet_IlkFaktorunDuzeyi
+                            BirinciDuzeyDegeri = Kovaryet_IlkFaktorunDuzeyi
                         End If
 
 
                         IlkFaktorSolSonHarfliAdres = ConvertToLetter(IlkFaktorSutunu)
                         AranacakToplamHucre2 = IlkFaktorSolSonHarfliAdres & CStr(i)
                         AranacakToplamHucre3 = IlkFaktorSolSonHarfliAdres & CStr(SagSon)
-                        AaranBetwenn = Nothing
+                        SonrakiDuzeyHucresi = Nothing
                         ' When row i is not at the column level, Find jumps to the next row at
                         ' that level within rows i..SagSon. Find starts after the range's first
                         ' cell, which was just shown not to match, so any hit lies below row i. If
                         ' nothing is found, or row i is the last one, the count so far is final.
-                        If Not IlkFaktorunDuzeyi = ArananSutunHarfi2 Then
+                        If Not IlkFaktorunDuzeyi = BirinciDuzeyDegeri Then
                             If AnaDongu = False Then
-                                AaranBetwenn = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Range(AranacakToplamHucre2, AranacakToplamHucre3).Find(IlkFaktorunDuzeyi)
+                                SonrakiDuzeyHucresi = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Range(AranacakToplamHucre2, AranacakToplamHucre3).Find(IlkFaktorunDuzeyi)
                             End If
                             If AnaDongu = True Then
-                                AaranBetwenn = Nothing
+                                SonrakiDuzeyHucresi = Nothing
                             End If
-                            If AaranBetwenn Is Nothing Or i = SagSon Then
+                            If SonrakiDuzeyHucresi Is Nothing Or i = SagSon Then
                                 GoTo OrtakGozlemiYaz
                             End If
 
 
                             ' Assigning the For counter moves the scan to the found row, and Next
                             ' then continues from the row after it.
-                            i = AaranBetwenn.Row
+                            i = SonrakiDuzeyHucresi.Row
 
                             If AnaDongu = False Then
-                                ArananSutunHarfi = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Cells(i, IlkFaktorSutunu).Value
+                                BirinciDuzeyEtiketi = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Cells(i, IlkFaktorSutunu).Value
                             End If
 
                             If AnaDongu = False Then
-                                ArananSutunHarfi2 = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Cells(i, IlkFaktorSutunu).Value
+                                BirinciDuzeyDegeri = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Cells(i, IlkFaktorSutunu).Value
                             End If
                             If AnaDongu = True Then
-                                ArananSutunHarfi = Kovaryet_IlkFaktorunDuzeyi
+                                BirinciDuzeyEtiketi = Kovaryet_IlkFaktorunDuzeyi
                             End If
                             If AnaDongu = True Then
-                                ArananSutunHarfi2 = Kovaryet_IlkFaktorunDuzeyi
+                                BirinciDuzeyDegeri = Kovaryet_IlkFaktorunDuzeyi
                             End If
                         End If
                         ' Heading plus cell value rebuilds the full label, so it compares directly
                         ' with row 2 and column B, e.g. heading "Irk" and value "B" give "IrkB".
-                        ArananSutunHarfi = NihaiBirinciFaktor & ArananSutunHarfi
+                        BirinciDuzeyEtiketi = NihaiBirinciFaktor & BirinciDuzeyEtiketi
 
                         If AnaDongu = False Then
-                            ArananSutunHarfi3 = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Cells(i, IkinciFaktorSutunu).Value
+                            IkinciDuzeyEtiketi = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("VeriSayfasi").Cells(i, IkinciFaktorSutunu).Value
                         Else
-                            ArananSutunHarfi3 = Kovaryet_IkinciFaktorunDuzeyi
+                            IkinciDuzeyEtiketi = Kovaryet_IkinciFaktorunDuzeyi
                         End If
 
-                        ArananSutunHarfi3 = NihaiIkinciFaktor & ArananSutunHarfi3
+                        IkinciDuzeyEtiketi = NihaiIkinciFaktor & IkinciDuzeyEtiketi
 
                         ' On the diagonal, with the same factor and label on both sides, every
                         ' record at that level counts once.
                         If SatirFaktorAdi = IlkFaktorAktifHucre Then
                             If SatirFaktorDuzeyi = IkinciFaktorAktifHucre Then
-                                If ArananSutunHarfi = IkinciFaktorAktifHucre And ArananSutunHarfi3 = SatirFaktorDuzeyi Then
+                                If BirinciDuzeyEtiketi = IkinciFaktorAktifHucre And IkinciDuzeyEtiketi = SatirFaktorDuzeyi Then
 
                                     If AnaDongu = True Then
                                         ortak_gozlem_SayisiSon23 = ArananSatir23
@@ -822,7 +814,7 @@ Partial Module SelleNiaModule1
                         ' and its row-factor label match. The running count is also written to
                         ' both cells as it grows and written again after the loop.
                         If Not SatirFaktorAdi = IlkFaktorAktifHucre Then
-                            If ArananSutunHarfi = IkinciFaktorAktifHucre And ArananSutunHarfi3 = SatirFaktorDuzeyi Then
+                            If BirinciDuzeyEtiketi = IkinciFaktorAktifHucre And IkinciDuzeyEtiketi = SatirFaktorDuzeyi Then
 
                                 If AnaDongu = True Then
                                     ortak_gozlem_SayisiSon23 = ArananSatir23
