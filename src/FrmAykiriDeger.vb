@@ -85,7 +85,7 @@ Public Class FrmAykiriDeger
     Private Sub ButtonAnaliz_Click(sender As Object, e As EventArgs) Handles ButtonAnaliz.Click
         Dim Veriler
         Dim b As Long
-        Dim HucreDegeri, Objem2 As Excel.Range
+        Dim HucreDegeri, VeriAraligi As Excel.Range
         Dim Adet As Integer = 0
 
         ' Kullanıcıdan Z-Score eşiğini al
@@ -122,12 +122,12 @@ Public Class FrmAykiriDeger
 
         Dim ws As Excel.Worksheet = CType(Globals.ThisAddIn.Application.ActiveSheet, Excel.Worksheet)
         ' The data range runs from row 2 to row b, which skips the header row.
-        Objem2 = CType(ws.Range(ws.Cells(2, SutunKodu), ws.Cells(b, SutunKodu)), Excel.Range)
+        VeriAraligi = CType(ws.Range(ws.Cells(2, SutunKodu), ws.Cells(b, SutunKodu)), Excel.Range)
 
         Try
             ' Ortalama ve Standart Sapma Hesapla
-            Dim Ortalama As Double = Globals.ThisAddIn.Application.WorksheetFunction.Average(Objem2)
-            Dim StandartSapma As Double = Globals.ThisAddIn.Application.WorksheetFunction.StDev(Objem2)
+            Dim Ortalama As Double = Globals.ThisAddIn.Application.WorksheetFunction.Average(VeriAraligi)
+            Dim StandartSapma As Double = Globals.ThisAddIn.Application.WorksheetFunction.StDev(VeriAraligi)
 
             ' Sonuç bilgilerini göster
             ListBoxSonuclar.Items.Add("=== AYKIRI DEĞER ANALİZİ (Z-SCORE) ===")
@@ -144,7 +144,7 @@ Public Class FrmAykiriDeger
             ' Each cell is handled on its own. Numeric cells beyond the threshold are painted and
             ' listed, other numeric cells have any fill removed (which also clears colours from
             ' earlier runs), and blank or text cells are left untouched.
-            For Each HucreDegeri In Objem2
+            For Each HucreDegeri In VeriAraligi
                 Try
                     ' The row is captured first so the Catch below can name the row that failed.
                     Satir = HucreDegeri.Row

@@ -21,8 +21,6 @@ Public Class FrmHasarliVeri
     ''' scan.
     ''' </summary>
     Dim BurdanDevamEttenGel As Boolean = False
-    Dim ProgresMax As Long
-    Dim ProgresMin As Long
 
 
     Private Sub FrmHasarliVeri_Load(sender As Object, e As EventArgs) Handles Me.Load

@@ -39,7 +39,6 @@ Public Class FrmTanimlayiciIstatistik
         Dim Maksimum, Minimum As Double
         Dim StandartSapma, StandartHata As Double
         Dim VaryasyonKatsayisi As Double
-        Dim AnlamliBasamaklar As String = "{#####.###}"
 
         Dim AktifSatirlar = Globals.ThisAddIn.Application.ActiveSheet.Rows
         SatirSayisi = AktifSatirlar.Count - 1

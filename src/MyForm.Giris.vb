@@ -10,10 +10,8 @@ Partial Public Class MyForm
     Inherits System.Windows.Forms.Form
 
     Private Sub FrmGiris_Shown(sender As Object, e As EventArgs) Handles Me.Shown
-        Dim ItemNo(1000) As String
         Dim sheetCount As Integer
         Dim i As Integer
-        Dim Item As String
         Dim sutunSayfasi As String
         Dim activeSheetName As String
         ' Shown comes once per form; Mono raises it again on the Show at the end of this handler.

@@ -36,14 +36,12 @@ Partial Public Class MyForm
         Dim NSayisiİ, NSayisij As Double
         Dim t_Degeri As Double
         Dim CiktiSatiri As Long
-        Dim DuzeySayisi As Long
 
         Dim birincisi As String
         Dim ikincisi As String
         Dim Duzey1 As String
         Dim Duzey2 As String
 
-        DuzeySayisi = OrtalamalarSatirSonu - OrtalamalarSatirBasi + 1
         ' Alpha is fixed at 0.05 and split over both tails. HSD must be a positive
         ' degrees-of-freedom count or the worksheet function raises an error.
         tCrit = Globals.ThisAddIn.Application.WorksheetFunction.T_Inv_2T(0.05, HSD) ''Kritik T Tablo Degeri DT Degeridir ve excel modulu ile alindi

@@ -15,7 +15,7 @@ Partial Public Class MyForm
     ''' resets all three selection lists from its headers.
     ''' </summary>
     Private Sub ButtonVeriSayfasiOnayi_Click(sender As Object, e As EventArgs) Handles ButtonVeriSayfasiOnayi.Click
-        Dim CevapVariSaklis As String
+        Dim VeriSayfasiAdi As String
         Dim SutunIndeksi As Long
         Dim SatirIndeksi As Long
         Dim ArrayIndex As Long
@@ -34,19 +34,19 @@ Partial Public Class MyForm
         ' The fixed name lets every later step find the paste target by name.
         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Add().Name = "VeriSayfasi"
 
-        CevapVariSaklis = TextBoxVeriSayfasi.Text
+        VeriSayfasiAdi = TextBoxVeriSayfasi.Text
 
-        If CevapVariSaklis = "" Then
+        If VeriSayfasiAdi = "" Then
             MsgBox("Uygun bir sayfa seçin..")
         Else
-            Call FiltreyiKaldirEgerVarsa(CevapVariSaklis)
+            Call FiltreyiKaldirEgerVarsa(VeriSayfasiAdi)
 
-            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(CevapVariSaklis).Activate
+            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(VeriSayfasiAdi).Activate
 
             ' Select needs the sheet to be active. Cells.Select then takes the whole sheet, so the
             ' copy includes every used cell.
-            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(CevapVariSaklis).Select
-            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(CevapVariSaklis).Cells.Select
+            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(VeriSayfasiAdi).Select
+            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(VeriSayfasiAdi).Cells.Select
 
             Globals.ThisAddIn.Application.Application.Selection.Copy
 

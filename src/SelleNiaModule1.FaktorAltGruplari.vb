@@ -36,7 +36,7 @@ Partial Module SelleNiaModule1
         End If
         '----------------------------------------------------------------------
         Dim GroupNames(1000000) As String
-        Dim FaktorIsmi, NameOfGroupsJ As String
+        Dim FaktorIsmi As String
         Dim j, FaktorIsmiUzunluk, LastRowNumber As Long
         'Hatanın Önceden Varlığını Sorguluyor.
         GenelHata = False
