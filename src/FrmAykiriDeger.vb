@@ -201,8 +201,8 @@ Public Class FrmAykiriDeger
             ListBoxSonuclar.Items.Add("-------------------------------------------")
             ' The total counts the numeric values only, so blanks and text do not lower the ratio:
             ' 100 numbers with 5 outliers give 5%.
-            ListBoxSonuclar.Items.Add("Toplam Veri Sayısı: " & CStr(VeriSayisi))
-            ListBoxSonuclar.Items.Add("Aykırı Değer Sayısı: " & CStr(Adet))
+            ListBoxSonuclar.Items.Add("Toplam Veri Sayısı: " & VeriSayisi)
+            ListBoxSonuclar.Items.Add("Aykırı Değer Sayısı: " & Adet)
             ListBoxSonuclar.Items.Add("Aykırı Değer Oranı: %" & Format((Adet / VeriSayisi) * 100, "##.##"))
 
             If Adet = 0 Then

@@ -746,8 +746,8 @@ Partial Module SelleNiaModule1
 
 
                         IlkFaktorSolSonHarfliAdres = ConvertToLetter(IlkFaktorSutunu)
-                        AranacakToplamHucre2 = IlkFaktorSolSonHarfliAdres & CStr(i)
-                        AranacakToplamHucre3 = IlkFaktorSolSonHarfliAdres & CStr(SagSon)
+                        AranacakToplamHucre2 = IlkFaktorSolSonHarfliAdres & i
+                        AranacakToplamHucre3 = IlkFaktorSolSonHarfliAdres & SagSon
                         SonrakiDuzeyHucresi = Nothing
                         ' When row i is not at the column level, Find jumps to the next row at
                         ' that level within rows i..SagSon. Find starts after the range's first
@@ -847,7 +847,7 @@ OrtakGozlemiYaz:
                     ' Logs the pair with jj out of SonSatir as progress. It then moves the event
                     ' list selection down by one, but only while it is not already on the last
                     ' item.
-                    MyForm.OlayMesajiEkle("(" & CStr(SiraNumarasi) & "/" & CStr(SonFaktor) & ") " & IkinciFaktorAktifHucre & " ve " & SatirFaktorDuzeyi & " ikilisi Ortak gözlem sayısı:" & ortak_gozlem_SayisiSon23.ToString)
+                    MyForm.OlayMesajiEkle("(" & SiraNumarasi & "/" & SonFaktor & ") " & IkinciFaktorAktifHucre & " ve " & SatirFaktorDuzeyi & " ikilisi Ortak gözlem sayısı:" & ortak_gozlem_SayisiSon23.ToString)
                     If MyForm.ListBoxOlaylar.Items.Count > 0 AndAlso MyForm.ListBoxOlaylar.SelectedIndex < MyForm.ListBoxOlaylar.Items.Count - 1 Then
                         MyForm.ListBoxOlaylar.SelectedIndex += 1
                     End If

@@ -65,7 +65,7 @@ Partial Module SelleNiaModule1
                 'kullanıcıdan boş hücre kontrolü
                 If NameOfGroupsJ1 Is Nothing OrElse NameOfGroupsJ1 Is DBNull.Value Then
                     ' boş ise → uyarı ver, kod durdur.
-                    ColumnData = "VeriSayfasi " & ColumnName & CStr(j) & " hücresinde faktör düzeyi boş/null olamaz. İşlem durduruldu."
+                    ColumnData = "VeriSayfasi " & ColumnName & j & " hücresinde faktör düzeyi boş/null olamaz. İşlem durduruldu."
                     Try
                         ' CallByName calls the form's Bildirim method by name; if that call
                         ' fails, a message box shows the text instead, and the message is
@@ -85,7 +85,7 @@ Partial Module SelleNiaModule1
                 ' and "Holstein1" become one level.
                 NameOfGroupsJ2 = NameOfGroupsJ2.Replace(" ", "") 'boş veriyi siler.
                 If NameOfGroupsJ2 = "" Then 'Eğer NameOfGroupsJ2 değeri boşluk veya NBSP karakteri ise ve bunlar silindikten sonra "" halini aldıysa...
-                    ColumnData = "VeriSayfasi " & ColumnName & CStr(j) & " hücresindeki faktör düzeyi yalnızca boşluk içeriyor. İşlem durduruldu."
+                    ColumnData = "VeriSayfasi " & ColumnName & j & " hücresindeki faktör düzeyi yalnızca boşluk içeriyor. İşlem durduruldu."
                     Try
                         CallByName(MyForm, "Bildirim", CallType.Method, ColumnData)
                     Catch
@@ -171,7 +171,7 @@ Partial Module SelleNiaModule1
 
         FindFactorSubGroupNames = sira
         MyForm.ProgressBar1.Visible = False
-        MyForm.OlayMesajiEkle(sira.ToString & " sirasına kadar " & FaktorIsmi & " ve " & CStr(CounterOfGroup) & " duzeyi hazirlandı.")
+        MyForm.OlayMesajiEkle(sira.ToString & " sirasına kadar " & FaktorIsmi & " ve " & CounterOfGroup & " duzeyi hazirlandı.")
         MyForm.SmartDoEvents()
         ' The level count is stored on the form only when a random factor is named.
         If MyForm.TxtBoxRandomFaktor.Text <> "" Then
@@ -180,7 +180,7 @@ Partial Module SelleNiaModule1
         ' Marks the slot just before this factor's block. Example: sira ends at 6 with 3
         ' levels, so slot 3 gets Giris-3. With no data rows the count is 0, so slot sira
         ' itself gets Giris-0.
-        FaktorDuzeyiIsareti((sira) - CounterOfGroup) = "Giris-" & CStr(CounterOfGroup)
+        FaktorDuzeyiIsareti((sira) - CounterOfGroup) = "Giris-" & CounterOfGroup
         ' Selecting the last entry keeps the newest event message visible.
         MyForm.ListBoxOlaylar.SelectedIndex = MyForm.ListBoxOlaylar.Items.Count - 1
 

@@ -500,7 +500,7 @@ Sonnerdeyiz:
             For VektorIlkBoyut2 = 3 To DesenMatrisiToplamBoyutu - 1
                 MyForm.ProgressBar1.Value = VektorIlkBoyut2
                 MyForm.SmartDoEvents()
-                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("E" & CStr(VektorIlkBoyut2)).Value = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(VektorIlkBoyut2, DesenMatrisiToplamBoyutu).Value
+                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("E" & VektorIlkBoyut2).Value = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(VektorIlkBoyut2, DesenMatrisiToplamBoyutu).Value
                 MyForm.SmartDoEvents()
             Next
             MyForm.SmartDoEvents()
@@ -523,8 +523,8 @@ Sonnerdeyiz:
                     Toplam = DuzeltilmisSabit + Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Cells(VektorIlkBoyut2, 4).value
                 End If
 
-                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("F" & CStr(VektorIlkBoyut2)).Value = Toplam
-                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("F" & CStr(VektorIlkBoyut2)).Font.Color = System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.DarkBlue)
+                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("F" & VektorIlkBoyut2).Value = Toplam
+                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("F" & VektorIlkBoyut2).Font.Color = System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.DarkBlue)
             Next VektorIlkBoyut2
             MyForm.SmartDoEvents()
             MyForm.SmartDoEvents()
@@ -546,7 +546,7 @@ Sonnerdeyiz:
             For VektorIlkBoyut2 = 4 To DesenMatrisiToplamBoyutu - 1
                 MyForm.ProgressBar1.Value = VektorIlkBoyut2
                 MyForm.SmartDoEvents()
-                If Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("A" & CStr(VektorIlkBoyut2)).Value <> Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("A" & CStr(VektorIlkBoyut2 + 1)).Value Then GrupSonuSayisi += 1
+                If Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("A" & VektorIlkBoyut2).Value <> Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("A" & VektorIlkBoyut2 + 1).Value Then GrupSonuSayisi += 1
                 DuzeySatiriSayisi += 1
             Next VektorIlkBoyut2
 
@@ -592,8 +592,8 @@ Sonnerdeyiz:
             ' its right-hand side in column E, summed over rows 3 to DesenMatrisiToplamBoyutu-1;
             ' empty cells become 0 through CDbl.
             For VektorIlkBoyut2 = 3 To DesenMatrisiToplamBoyutu - 1
-                Hucre1 = CDbl(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("D" & CStr(VektorIlkBoyut2)).Value)
-                Hucre2 = CDbl(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("E" & CStr(VektorIlkBoyut2)).Value)
+                Hucre1 = CDbl(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("D" & VektorIlkBoyut2).Value)
+                Hucre2 = CDbl(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("E" & VektorIlkBoyut2).Value)
                 ModelKareToplami = ModelKareToplami + Hucre1 * Hucre2 'Σxixi
             Next VektorIlkBoyut2
 
@@ -765,18 +765,18 @@ Sonnerdeyiz:
             ' FDist gives the right-tail probability of F for the given numerator and denominator
             ' degrees of freedom; Format rounds it to 12 decimals before it is written.
             YeniP_Degeri = Globals.ThisAddIn.Application.WorksheetFunction.FDist(ModelF_Degeri, ModelSerbestlikDerecesi, HataSerbestlikDerecesi)
-            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("L4") = Format(CDbl(YeniP_Degeri), "0.000000000000")
+            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("L4") = Format(YeniP_Degeri, "0.000000000000")
 
             If BirinciKovaryet = True And TekYonluANOVA = True Then 'Tekyönlü ANOVA ile hesaplanıyorsa..
                 BuFaktor_P_Degeri = Globals.ThisAddIn.Application.WorksheetFunction.FDist(BuFaktorF_degeri, BuFaktorSerbestlikDerecesi, HataSerbestlikDerecesi)
-                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("L6") = Format(CDbl(BuFaktor_P_Degeri), "0.000000000000")
+                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("L6") = Format(BuFaktor_P_Degeri, "0.000000000000")
                 BirinciKovaryet_P_Degeri = Globals.ThisAddIn.Application.WorksheetFunction.FDist(CDbl(BirinciKovaryetF_degeri), BirinciKovaryetSerbestlikDerecesi, HataSerbestlikDerecesi)
-                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("L7") = Format(CDbl(BirinciKovaryet_P_Degeri), "0.000000000000")
+                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("L7") = Format(BirinciKovaryet_P_Degeri, "0.000000000000")
             End If
 
             If BirinciKovaryet = True And CokYonluANOVA = True Then 'Çokyönlü ANOVA ile hesaplanıyorsa..
                 BirinciKovaryet_P_Degeri = Globals.ThisAddIn.Application.WorksheetFunction.FDist(CDbl(BirinciKovaryetF_degeri), BirinciKovaryetSerbestlikDerecesi, HataSerbestlikDerecesi)
-                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("L6") = Format(CDbl(BirinciKovaryet_P_Degeri), "0.000000000000")
+                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("L6") = Format(BirinciKovaryet_P_Degeri, "0.000000000000")
             End If
 
             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("KatsayilarVektoru").Range("M2") = "R2"
