@@ -126,11 +126,11 @@ Public Class FrmHasarliVeri
             System.Windows.Forms.Application.DoEvents()
         End If
         Dim EnSonSatir As Long
-        Dim Sutun As Long
-        Dim i1 As Object
+        Dim SatirNo As Long
+        Dim HucreIcerigi As Object
 
         Dim SeciliSutunVeriTipi As String
-        Dim etiket As Boolean
+        Dim SayisalMi As Boolean
         Dim satiranlikveri As String
         Dim sh = DirectCast(Globals.ThisAddIn.Application.ActiveSheet, Microsoft.Office.Interop.Excel.Worksheet)
         ' The last row comes from column A, not from the chosen column, so rows below the last
@@ -152,32 +152,32 @@ Public Class FrmHasarliVeri
 
         ProgressBar1.Visible = True
 
-        ' Sutun holds the row number here. After a full pass it ends at EnSonSatir + 1; after Exit
-        ' For it holds the flagged row.
-        For Sutun = SatirKodu To EnSonSatir
+        ' After a full pass SatirNo ends at EnSonSatir + 1; after Exit For it holds the flagged
+        ' row.
+        For SatirNo = SatirKodu To EnSonSatir
             ' Only values strictly inside the range are assigned, which keeps Value within Minimum
             ' and Maximum so the progress bar accepts it.
-            If Sutun < ProgressBar1.Maximum And Sutun > ProgressBar1.Minimum Then
-                ProgressBar1.Value = Sutun
+            If SatirNo < ProgressBar1.Maximum And SatirNo > ProgressBar1.Minimum Then
+                ProgressBar1.Value = SatirNo
             End If
 
             ' Moving Excel's active cell row by row shows the scan position whenever screen
             ' updating is on.
-            sh.Cells(Sutun, 1).Activate()
+            sh.Cells(SatirNo, 1).Activate()
             System.Windows.Forms.Application.DoEvents() 'ekran surekli olsun diye.
 
             If SeciliSutunVeriTipi = "Sayısal" Then
                 ' Value2 returns date cells as serial numbers, so a date passes the numeric test.
-                i1 = sh.Cells(Sutun, SutunKodu).Value2
-                etiket = IsNumeric(i1)
-                If etiket = False Then
+                HucreIcerigi = sh.Cells(SatirNo, SutunKodu).Value2
+                SayisalMi = IsNumeric(HucreIcerigi)
+                If SayisalMi = False Then
                     MesajKutusu.Bildirim("Burada Sayısal olmayan veri var.")
-                    satiranlikveri = "Satir: " & Sutun & " Sutun: " & SutunKodu & " Sayısal olmayan veri."
+                    satiranlikveri = "Satir: " & SatirNo & " Sutun: " & SutunKodu & " Sayısal olmayan veri."
                     LstBoxMesajlar.Items.Add(satiranlikveri)
-                    TextBoxSatirNo.Text = Sutun
+                    TextBoxSatirNo.Text = SatirNo
                     LstBoxMesajlar.SelectedIndex = LstBoxMesajlar.Items.Count - 1
-                    sh.Cells(Sutun, SutunKodu).Select()
-                    sh.Cells(Sutun, 1).EntireRow.Interior.Color = ColorTranslator.ToOle(Color.Aqua)
+                    sh.Cells(SatirNo, SutunKodu).Select()
+                    sh.Cells(SatirNo, 1).EntireRow.Interior.Color = ColorTranslator.ToOle(Color.Aqua)
                     ' Screen updating is turned back on so the user can see the selected cell and
                     ' the colored row.
                     Globals.ThisAddIn.Application.ScreenUpdating = True 'Arkaplan degisiklikleri görüntüleme
@@ -195,7 +195,7 @@ Public Class FrmHasarliVeri
                         player.Play()
                     End If
                     'Ses yapılandırması biter
-                    sh.Cells(Sutun, 1).EntireRow.Interior.Color = ColorTranslator.ToOle(Color.Aqua)
+                    sh.Cells(SatirNo, 1).EntireRow.Interior.Color = ColorTranslator.ToOle(Color.Aqua)
                     ' The changed form color signals a hit; the next start sets it back to
                     ' Gainsboro.
                     Me.TransparencyKey = Color.LightBlue
@@ -205,17 +205,17 @@ Public Class FrmHasarliVeri
                 End If
             End If
             If SeciliSutunVeriTipi = "AlfaSayısal" Then
-                i1 = sh.Cells(Sutun, SutunKodu).Value2
+                HucreIcerigi = sh.Cells(SatirNo, SutunKodu).Value2
                 ' Blank or whitespace-only cells are caught before the numeric test, so they get
                 ' their own log text.
-                If i1 Is Nothing OrElse Trim(i1.ToString) = "" Then
+                If HucreIcerigi Is Nothing OrElse Trim(HucreIcerigi.ToString) = "" Then
                     'bir boşluk var
                     MesajKutusu.Bildirim("Burada ALFASAYISAL veri ararken bir boşluk bulundu...")
-                    satiranlikveri = "Satir: " & Sutun & " Sutun: " & SutunKodu & " Boşluk var."
+                    satiranlikveri = "Satir: " & SatirNo & " Sutun: " & SutunKodu & " Boşluk var."
                     LstBoxMesajlar.Items.Add(satiranlikveri)
-                    TextBoxSatirNo.Text = Sutun
+                    TextBoxSatirNo.Text = SatirNo
                     LstBoxMesajlar.SelectedIndex = LstBoxMesajlar.Items.Count - 1
-                    sh.Cells(Sutun, SutunKodu).Select()
+                    sh.Cells(SatirNo, SutunKodu).Select()
                     Globals.ThisAddIn.Application.ScreenUpdating = True 'Arkaplan degisiklikleri görüntüleme
                     System.Windows.Forms.Application.DoEvents() 'ekran surekli olsun diye.
                     'Ses yapılandırması başla
@@ -229,22 +229,22 @@ Public Class FrmHasarliVeri
                         player.Play()
                     End If
                     'Ses yapılandırması biter
-                    sh.Cells(Sutun, 1).EntireRow.Interior.Color = ColorTranslator.ToOle(Color.Aqua)
+                    sh.Cells(SatirNo, 1).EntireRow.Interior.Color = ColorTranslator.ToOle(Color.Aqua)
                     Me.TransparencyKey = Color.LightBlue
                     Me.BackColor = Color.DarkGoldenrod
                     Exit For
                 End If
                 ' IsNumeric also accepts numeric text, so "12" stored as text is flagged while
                 ' "A12" passes.
-                etiket = IsNumeric(i1)
-                If etiket = True Then
+                SayisalMi = IsNumeric(HucreIcerigi)
+                If SayisalMi = True Then
 
                     MesajKutusu.Bildirim("Burada AlfaSayısal olmayan bir veri var.")
-                    satiranlikveri = "Satir: " & Sutun & " Sutun: " & SutunKodu & " Sayısal veri."
+                    satiranlikveri = "Satir: " & SatirNo & " Sutun: " & SutunKodu & " Sayısal veri."
                     LstBoxMesajlar.Items.Add(satiranlikveri)
-                    TextBoxSatirNo.Text = Sutun
+                    TextBoxSatirNo.Text = SatirNo
                     LstBoxMesajlar.SelectedIndex = LstBoxMesajlar.Items.Count - 1
-                    sh.Cells(Sutun, SutunKodu).Select()
+                    sh.Cells(SatirNo, SutunKodu).Select()
                     Globals.ThisAddIn.Application.ScreenUpdating = True 'Arkaplan degisiklikleri görüntüleme
                     System.Windows.Forms.Application.DoEvents() 'ekran surekli olsun diye.
                     'Ses yapılandırması başla
@@ -258,7 +258,7 @@ Public Class FrmHasarliVeri
                         player.Play()
                     End If
                     'Ses yapılandırması biter
-                    sh.Cells(Sutun, 1).EntireRow.Interior.Color = ColorTranslator.ToOle(Color.Aqua)
+                    sh.Cells(SatirNo, 1).EntireRow.Interior.Color = ColorTranslator.ToOle(Color.Aqua)
                     Me.TransparencyKey = Color.LightBlue
                     Me.BackColor = Color.DarkGoldenrod
                     Exit For
@@ -271,40 +271,40 @@ Public Class FrmHasarliVeri
             If SeciliSutunVeriTipi = "Tarih" Then
                 ' Value, not Value2, is read here so that date cells arrive as dates and their
                 ' text passes IsDate; a plain number such as 45000 becomes "45000" and is flagged.
-                i1 = sh.Cells(Sutun, SutunKodu).Value
-                If i1 Is Nothing OrElse Trim(i1.ToString) = "" Then
+                HucreIcerigi = sh.Cells(SatirNo, SutunKodu).Value
+                If HucreIcerigi Is Nothing OrElse Trim(HucreIcerigi.ToString) = "" Then
                     'bir boşluk var
                     MesajKutusu.Bildirim("Burada tarih ararken bir boşluk bulundu...")
-                    satiranlikveri = "Satir: " & Sutun & " Sutun: " & SutunKodu & " Boşluk ."
+                    satiranlikveri = "Satir: " & SatirNo & " Sutun: " & SutunKodu & " Boşluk ."
                     LstBoxMesajlar.Items.Add(satiranlikveri)
-                    TextBoxSatirNo.Text = Sutun
+                    TextBoxSatirNo.Text = SatirNo
                     LstBoxMesajlar.SelectedIndex = LstBoxMesajlar.Items.Count - 1
-                    sh.Cells(Sutun, SutunKodu).Select()
+                    sh.Cells(SatirNo, SutunKodu).Select()
                     Globals.ThisAddIn.Application.ScreenUpdating = True 'Arkaplan degisiklikleri görüntüleme
                     System.Windows.Forms.Application.DoEvents() 'ekran surekli olsun diye.
 
-                    sh.Cells(Sutun, 1).EntireRow.Interior.Color = ColorTranslator.ToOle(Color.Aqua)
+                    sh.Cells(SatirNo, 1).EntireRow.Interior.Color = ColorTranslator.ToOle(Color.Aqua)
                     Me.TransparencyKey = Color.LightBlue
                     Me.BackColor = Color.DarkGoldenrod
                     Exit For
                 Else
                     Dim VeriTipi As String
-                    VeriTipi = i1.ToString()
+                    VeriTipi = HucreIcerigi.ToString()
                     ' IsDate parses according to the current culture, so the same text can pass or
                     ' fail on different systems.
-                    etiket = IsDate(VeriTipi)
-                    If etiket = False Then
+                    SayisalMi = IsDate(VeriTipi)
+                    If SayisalMi = False Then
                         'Burada tarih formatında olmayan bir veri bulundu.
                         MesajKutusu.Bildirim("Burada Tarih olmayan bir veri var.")
-                        satiranlikveri = "Satir: " & Sutun & " Sutun: " & SutunKodu & " Tarih değil."
+                        satiranlikveri = "Satir: " & SatirNo & " Sutun: " & SutunKodu & " Tarih değil."
                         LstBoxMesajlar.Items.Add(satiranlikveri)
-                        TextBoxSatirNo.Text = Sutun
+                        TextBoxSatirNo.Text = SatirNo
                         LstBoxMesajlar.SelectedIndex = LstBoxMesajlar.Items.Count - 1
-                        sh.Cells(Sutun, SutunKodu).Select()
+                        sh.Cells(SatirNo, SutunKodu).Select()
                         Globals.ThisAddIn.Application.ScreenUpdating = True 'Arkaplan degisiklikleri görüntüleme
                         System.Windows.Forms.Application.DoEvents() 'ekran surekli olsun diye.
 
-                        sh.Cells(Sutun, 1).EntireRow.Interior.Color = ColorTranslator.ToOle(Color.Aqua)
+                        sh.Cells(SatirNo, 1).EntireRow.Interior.Color = ColorTranslator.ToOle(Color.Aqua)
                         Me.TransparencyKey = Color.LightBlue
                         Me.BackColor = Color.DarkGoldenrod
                         Exit For
@@ -318,7 +318,7 @@ Public Class FrmHasarliVeri
         Globals.ThisAddIn.Application.ScreenUpdating = True
         ' This also holds when the loop never runs because the start row is past EnSonSatir, and
         ' when a mismatch is found on the last row itself.
-        If Sutun >= EnSonSatir Then
+        If SatirNo >= EnSonSatir Then
             MesajKutusu.Bildirim("Tarama tamamlandı...")
         End If
     End Sub
