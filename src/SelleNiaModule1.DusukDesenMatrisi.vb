@@ -17,7 +17,7 @@ Partial Module SelleNiaModule1
 
         ' Drop list filled from index 1 to BulunanNumara, with index 0 unused; recording more than
         ' 10000 numbers throws an index error, which the Catch below reports.
-        Dim D(10000) As Integer 'Numara buraya kaydedilecek.
+        Dim AtilacakSatirlar(10000) As Integer 'Numara buraya kaydedilecek.
         Dim BuNumaralarVar As Boolean
 
         Dim i As Integer
@@ -66,7 +66,7 @@ Partial Module SelleNiaModule1
             MyForm.SmartDoEvents()
 
             ' Rows 1 to 3 and the last row are never recorded; for example, with BitisNo = 7 and
-            ' labels "A","A","B" in rows 4 to 6, D becomes {4, 6}.
+            ' labels "A","A","B" in rows 4 to 6, AtilacakSatirlar becomes {4, 6}.
             For SeriNo = 4 To BitisNo
                 MyForm.ProgressBar1.Visible = True
                 MyForm.ProgressBar1.Value = SeriNo
@@ -94,7 +94,7 @@ Partial Module SelleNiaModule1
                 'Numara ilk bulunduğu seri numarasından itibaren kullanılmaya başlayacaktır.
                 BulunanNumara = BulunanNumara + 1
                 ' A recorded number is later removed both as a row and as a column.
-                D(BulunanNumara) = SeriNo
+                AtilacakSatirlar(BulunanNumara) = SeriNo
 
 Atla:
             Next
@@ -117,7 +117,7 @@ Atla:
             ' matrix.
             For i = BaslangicNo To BitisNo
                 MyForm.ProgressBar1.Value = i
-                BuNumaralarVar = DiziIcindeBuVarmi(D, BulunanNumara, i)
+                BuNumaralarVar = DiziIcindeBuVarmi(AtilacakSatirlar, BulunanNumara, i)
 
                 If BuNumaralarVar = True Then
                     GoTo Gec
@@ -132,7 +132,7 @@ Atla:
                     Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Activate()
                     MyForm.SmartDoEvents()
                     Hucre = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("DesenMatrisi").Cells(m, i)
-                    BuNumaralarVar = DiziIcindeBuVarmi(D, BulunanNumara, m)
+                    BuNumaralarVar = DiziIcindeBuVarmi(AtilacakSatirlar, BulunanNumara, m)
                     If BuNumaralarVar = True Then
                         GoTo Atla2
                     End If
