@@ -130,7 +130,7 @@ Public Class FrmHasarliVeri
         Dim HucreIcerigi As Object
 
         Dim SeciliSutunVeriTipi As String
-        Dim SayisalMi As Boolean
+        Dim KontrolSonucu As Boolean
         Dim satiranlikveri As String
         Dim sh = DirectCast(Globals.ThisAddIn.Application.ActiveSheet, Microsoft.Office.Interop.Excel.Worksheet)
         ' The last row comes from column A, not from the chosen column, so rows below the last
@@ -169,8 +169,8 @@ Public Class FrmHasarliVeri
             If SeciliSutunVeriTipi = "Sayısal" Then
                 ' Value2 returns date cells as serial numbers, so a date passes the numeric test.
                 HucreIcerigi = sh.Cells(SatirNo, SutunKodu).Value2
-                SayisalMi = IsNumeric(HucreIcerigi)
-                If SayisalMi = False Then
+                KontrolSonucu = IsNumeric(HucreIcerigi)
+                If KontrolSonucu = False Then
                     MesajKutusu.Bildirim("Burada Sayısal olmayan veri var.")
                     satiranlikveri = "Satir: " & SatirNo & " Sutun: " & SutunKodu & " Sayısal olmayan veri."
                     LstBoxMesajlar.Items.Add(satiranlikveri)
@@ -236,8 +236,8 @@ Public Class FrmHasarliVeri
                 End If
                 ' IsNumeric also accepts numeric text, so "12" stored as text is flagged while
                 ' "A12" passes.
-                SayisalMi = IsNumeric(HucreIcerigi)
-                If SayisalMi = True Then
+                KontrolSonucu = IsNumeric(HucreIcerigi)
+                If KontrolSonucu = True Then
 
                     MesajKutusu.Bildirim("Burada AlfaSayısal olmayan bir veri var.")
                     satiranlikveri = "Satir: " & SatirNo & " Sutun: " & SutunKodu & " Sayısal veri."
@@ -292,8 +292,8 @@ Public Class FrmHasarliVeri
                     VeriTipi = HucreIcerigi.ToString()
                     ' IsDate parses according to the current culture, so the same text can pass or
                     ' fail on different systems.
-                    SayisalMi = IsDate(VeriTipi)
-                    If SayisalMi = False Then
+                    KontrolSonucu = IsDate(VeriTipi)
+                    If KontrolSonucu = False Then
                         'Burada tarih formatında olmayan bir veri bulundu.
                         MesajKutusu.Bildirim("Burada Tarih olmayan bir veri var.")
                         satiranlikveri = "Satir: " & SatirNo & " Sutun: " & SutunKodu & " Tarih değil."

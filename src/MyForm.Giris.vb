@@ -57,10 +57,9 @@ Partial Public Class MyForm
                         MessageBoxIcon.Question)
 
                 If userChoice = DialogResult.Yes Then
-                    ' Despite its name, this counts instances that were not closed, so 0 means
-                    ' every other instance exited. For example, two other processes where one
-                    ' exits in time and one times out give 1.
-                    Dim closedAppsCount As Integer = 0
+                    ' Counts the instances that were not closed, so 0 means every other instance exited.
+                    ' For example, two other processes where one exits in time and one times out give 1.
+                    Dim notClosedAppsCount As Integer = 0
                     For Each excelProcess As Process In otherAppProcesses
                         If excelProcess.Id <> thisExcelAppId Then
                             Try
@@ -72,21 +71,21 @@ Partial Public Class MyForm
                                     ' stop to prompt for saving, so a process still running after
                                     ' 3 seconds counts as not closed.
                                     If Not excelProcess.WaitForExit(3000) Then
-                                        closedAppsCount += 1
+                                        notClosedAppsCount += 1
                                     End If
                                 Else
-                                    closedAppsCount += 1
+                                    notClosedAppsCount += 1
                                 End If
                             Catch
-                                closedAppsCount += 1
+                                notClosedAppsCount += 1
                             End Try
                         End If
                     Next
 
-                    If closedAppsCount = 0 Then
+                    If notClosedAppsCount = 0 Then
                         Bildirim("Diğer açık Excel örnekleri kapatıldı.")
                     Else
-                        Bildirim(CStr(closedAppsCount) & " Excel örneği kapatılamadı. Lütfen manuel olarak kapatın.")
+                        Bildirim(CStr(notClosedAppsCount) & " Excel örneği kapatılamadı. Lütfen manuel olarak kapatın.")
                     End If
                 Else
                     MessageBox.Show(
